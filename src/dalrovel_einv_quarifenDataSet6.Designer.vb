@@ -1,0 +1,469 @@
+Option Strict Off
+Option Explicit On
+
+Partial Public Class dalrovel_einv_quarifenDataSet6
+    Inherits Global.System.Data.DataSet
+    
+    Partial Public Class vw_saledatamastDataTable
+        Inherits Global.System.Data.TypedTableBase(Of vw_saledatamastRow)
+        
+        Private columnCrDrRem As Global.System.Data.DataColumn
+        
+        Private columnInvTyp As Global.System.Data.DataColumn
+        
+        Private columninvtaxrt As Global.System.Data.DataColumn
+        
+        Private columnitname As Global.System.Data.DataColumn
+        
+        Private columninvno As Global.System.Data.DataColumn
+        
+        Private columnInvgatDate As Global.System.Data.DataColumn
+        
+        Private columnhsncode As Global.System.Data.DataColumn
+        
+        Private columnrt As Global.System.Data.DataColumn
+        
+        Private columntotwt As Global.System.Data.DataColumn
+        
+        Private columnBefTcsAmt As Global.System.Data.DataColumn
+        
+        Private columnamtafttax As Global.System.Data.DataColumn
+        
+        Private columnamtaftd As Global.System.Data.DataColumn
+        
+        Private columnunetwt As Global.System.Data.DataColumn
+        
+        Private columntcsamtit As Global.System.Data.DataColumn
+        
+        Private columnsnoinv As Global.System.Data.DataColumn
+        
+        Private columntokenno As Global.System.Data.DataColumn
+        
+        Private columnshipstatenm As Global.System.Data.DataColumn
+        
+        Private columnPrNm As Global.System.Data.DataColumn
+        
+        Private columnShipTradeNm As Global.System.Data.DataColumn
+        
+        Private columntrdtid As Global.System.Data.DataColumn
+        
+        Private columnInvIdNew2 As Global.System.Data.DataColumn
+        
+        Private columnInvCd As Global.System.Data.DataColumn
+        
+        Private columnInvAmtaftroff As Global.System.Data.DataColumn
+        
+        Private columnsalestatus As Global.System.Data.DataColumn
+        
+        Private columnemptywt As Global.System.Data.DataColumn
+        
+        Private columngrosswt As Global.System.Data.DataColumn
+        
+        Private columnRoytNo As Global.System.Data.DataColumn
+        
+        Private columnsaletyp As Global.System.Data.DataColumn
+        
+        Private columnSaleUnit As Global.System.Data.DataColumn
+        
+        Private columnTaxAmt As Global.System.Data.DataColumn
+        
+        Private columnSnoSale As Global.System.Data.DataColumn
+        
+        Private columnInvoiceNo As Global.System.Data.DataColumn
+        
+        Private columnENTRYDt As Global.System.Data.DataColumn
+        
+        Private columnBuyNo As Global.System.Data.DataColumn
+        
+        Private columnTaxNo As Global.System.Data.DataColumn
+        
+        Private columnTaxrt As Global.System.Data.DataColumn
+        
+        Private columnMatNo As Global.System.Data.DataColumn
+        
+        Private columnMatRt As Global.System.Data.DataColumn
+        
+        Private columnSaleWt As Global.System.Data.DataColumn
+        
+        Private columnSaleWtAmt As Global.System.Data.DataColumn
+        
+        Private columnEntryBy As Global.System.Data.DataColumn
+        
+        Private columnTaxNm As Global.System.Data.DataColumn
+        
+        Private columnmatnm As Global.System.Data.DataColumn
+        
+        Private columnsupfrm As Global.System.Data.DataColumn
+        
+        Private columnAmt As Global.System.Data.DataColumn
+        
+        Private columnInvAmt As Global.System.Data.DataColumn
+        
+        Private columnvehno As Global.System.Data.DataColumn
+        
+        Private columnInvIdNew As Global.System.Data.DataColumn
+        
+        Private columnInvDt As Global.System.Data.DataColumn
+        
+        Private columntinnop As Global.System.Data.DataColumn
+        
+        Private columnloctn As Global.System.Data.DataColumn
+        
+        Private columnHSNCd As Global.System.Data.DataColumn
+        
+        Private columnGSTCd As Global.System.Data.DataColumn
+        
+        Private columnsgstrt As Global.System.Data.DataColumn
+        
+        Private columncgstrt As Global.System.Data.DataColumn
+        
+        Private columnigstrt As Global.System.Data.DataColumn
+        
+        Private columnsgstamt As Global.System.Data.DataColumn
+        
+        Private columncgstamt As Global.System.Data.DataColumn
+        
+        Private columnigstamt As Global.System.Data.DataColumn
+        
+        Private columnroff As Global.System.Data.DataColumn
+        
+        Private columngstdestncd As Global.System.Data.DataColumn
+        
+        Private columnPartyGstCd As Global.System.Data.DataColumn
+        
+        Private columnGSTStCdC As Global.System.Data.DataColumn
+        
+        Private columnGSTStCd As Global.System.Data.DataColumn
+        
+        Private columnfinyr As Global.System.Data.DataColumn
+        
+        Private columndeladd1 As Global.System.Data.DataColumn
+        
+        Private columndeladd2 As Global.System.Data.DataColumn
+        
+        Private columnAddLn1 As Global.System.Data.DataColumn
+        
+        Private columnAddLn2 As Global.System.Data.DataColumn
+        
+        Private columncity As Global.System.Data.DataColumn
+        
+        Private columnbstate As Global.System.Data.DataColumn
+        
+        Private columnpincd As Global.System.Data.DataColumn
+        
+        Private columnShipStCd As Global.System.Data.DataColumn
+        
+        Private columnShipPinCd As Global.System.Data.DataColumn
+        
+        Private columndestntn As Global.System.Data.DataColumn
+        
+        Private columnShipCity As Global.System.Data.DataColumn
+        
+        Private columnShippAdd1 As Global.System.Data.DataColumn
+        
+        Private columnShipLegalNm As Global.System.Data.DataColumn
+        
+        Private columnshipgstno As Global.System.Data.DataColumn
+        
+        Private columnEInvStateNm As Global.System.Data.DataColumn
+        
+        Private columnAckDtchar As Global.System.Data.DataColumn
+        
+        Private columnirnnostr As Global.System.Data.DataColumn
+        
+        Private columnacknostr As Global.System.Data.DataColumn
+        
+        Private columneinvgen As Global.System.Data.DataColumn
+        
+        Private columnmobno As Global.System.Data.DataColumn
+        
+        Private columnemailoff As Global.System.Data.DataColumn
+        
+        Private columnREMOD2 As Global.System.Data.DataColumn
+        
+        Private columndepotared As Global.System.Data.DataColumn
+        
+        Private columnOthDet As Global.System.Data.DataColumn
+        
+        Private columnprinted As Global.System.Data.DataColumn
+        
+        Private columnoURstnM As Global.System.Data.DataColumn
+        
+        Private columnJUSTDT As Global.System.Data.DataColumn
+        
+        Private columnjustrem As Global.System.Data.DataColumn
+        
+        Private columnAdd1 As Global.System.Data.DataColumn
+        
+        Private columnAdd2 As Global.System.Data.DataColumn
+        
+        Private columnadd3 As Global.System.Data.DataColumn
+        
+        Private columnLedgLegalNm As Global.System.Data.DataColumn
+        
+        Private columnBuyPinCd As Global.System.Data.DataColumn
+        
+        Private columnGStMobNo As Global.System.Data.DataColumn
+        
+        Private columnsupemail As Global.System.Data.DataColumn
+        
+        Private columnOurGStNo As Global.System.Data.DataColumn
+        
+        Private columnOurLegalNm As Global.System.Data.DataColumn
+        
+        Private columnOurAdd1 As Global.System.Data.DataColumn
+        
+        Private columnOurAdd2 As Global.System.Data.DataColumn
+        
+        Private columnOurPinCd As Global.System.Data.DataColumn
+        
+        Private columnOurPh As Global.System.Data.DataColumn
+        
+        Private columnourstatenm As Global.System.Data.DataColumn
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Public Overloads Function Addvw_saledatamastRow( _
+                    ByVal CrDrRem As String,  _
+                    ByVal InvTyp As String,  _
+                    ByVal invtaxrt As Double,  _
+                    ByVal itname As String,  _
+                    ByVal invno As String,  _
+                    ByVal InvgatDate As String,  _
+                    ByVal hsncode As String,  _
+                    ByVal rt As Double,  _
+                    ByVal totwt As Double,  _
+                    ByVal BefTcsAmt As Double,  _
+                    ByVal amtafttax As Double,  _
+                    ByVal amtaftd As Double,  _
+                    ByVal unetwt As Double,  _
+                    ByVal tcsamtit As Integer,  _
+                    ByVal snoinv As Integer,  _
+                    ByVal tokenno As Integer,  _
+                    ByVal shipstatenm As String,  _
+                    ByVal PrNm As String,  _
+                    ByVal ShipTradeNm As String,  _
+                    ByVal trdtid As String,  _
+                    ByVal InvIdNew2 As Integer,  _
+                    ByVal InvCd As String,  _
+                    ByVal InvAmtaftroff As Double,  _
+                    ByVal salestatus As String,  _
+                    ByVal emptywt As Decimal,  _
+                    ByVal grosswt As Decimal,  _
+                    ByVal RoytNo As Decimal,  _
+                    ByVal saletyp As String,  _
+                    ByVal SaleUnit As String,  _
+                    ByVal TaxAmt As Double,  _
+                    ByVal SnoSale As Integer,  _
+                    ByVal InvoiceNo As String,  _
+                    ByVal ENTRYDt As Date,  _
+                    ByVal BuyNo As Integer,  _
+                    ByVal TaxNo As Integer,  _
+                    ByVal Taxrt As Double,  _
+                    ByVal MatNo As Integer,  _
+                    ByVal MatRt As Double,  _
+                    ByVal SaleWt As Double,  _
+                    ByVal SaleWtAmt As Double,  _
+                    ByVal EntryBy As String,  _
+                    ByVal TaxNm As String,  _
+                    ByVal matnm As String,  _
+                    ByVal supfrm As String,  _
+                    ByVal Amt As String,  _
+                    ByVal InvAmt As Double,  _
+                    ByVal vehno As String,  _
+                    ByVal InvIdNew As String,  _
+                    ByVal InvDt As Date,  _
+                    ByVal tinnop As String,  _
+                    ByVal loctn As String,  _
+                    ByVal HSNCd As String,  _
+                    ByVal GSTCd As String,  _
+                    ByVal sgstrt As Double,  _
+                    ByVal cgstrt As Double,  _
+                    ByVal igstrt As Double,  _
+                    ByVal sgstamt As Double,  _
+                    ByVal cgstamt As Double,  _
+                    ByVal igstamt As Double,  _
+                    ByVal roff As Double,  _
+                    ByVal gstdestncd As String,  _
+                    ByVal PartyGstCd As String,  _
+                    ByVal GSTStCdC As String,  _
+                    ByVal GSTStCd As String,  _
+                    ByVal finyr As String,  _
+                    ByVal deladd1 As String,  _
+                    ByVal deladd2 As String,  _
+                    ByVal AddLn1 As String,  _
+                    ByVal AddLn2 As String,  _
+                    ByVal city As String,  _
+                    ByVal bstate As String,  _
+                    ByVal pincd As String,  _
+                    ByVal ShipStCd As String,  _
+                    ByVal ShipPinCd As String,  _
+                    ByVal destntn As String,  _
+                    ByVal ShipCity As String,  _
+                    ByVal ShippAdd1 As String,  _
+                    ByVal ShipLegalNm As String,  _
+                    ByVal shipgstno As String,  _
+                    ByVal EInvStateNm As String,  _
+                    ByVal AckDtchar As String,  _
+                    ByVal irnnostr As String,  _
+                    ByVal acknostr As String,  _
+                    ByVal einvgen As String,  _
+                    ByVal mobno As String,  _
+                    ByVal emailoff As String,  _
+                    ByVal REMOD2 As String,  _
+                    ByVal depotared As String,  _
+                    ByVal OthDet As String,  _
+                    ByVal printed As String,  _
+                    ByVal oURstnM As String,  _
+                    ByVal JUSTDT As Date,  _
+                    ByVal justrem As String,  _
+                    ByVal Add1 As String,  _
+                    ByVal Add2 As String,  _
+                    ByVal add3 As String,  _
+                    ByVal LedgLegalNm As String,  _
+                    ByVal BuyPinCd As String,  _
+                    ByVal GStMobNo As String,  _
+                    ByVal supemail As String,  _
+                    ByVal OurGStNo As String,  _
+                    ByVal OurLegalNm As String,  _
+                    ByVal OurAdd1 As String,  _
+                    ByVal OurAdd2 As String,  _
+                    ByVal OurPinCd As String,  _
+                    ByVal OurPh As String,  _
+                    ByVal ourstatenm As String) As vw_saledatamastRow
+            Dim row0 As vw_saledatamastRow = CType(Me.NewRow,vw_saledatamastRow)
+            Dim columnValuesArray() As Object = New Object() {CrDrRem, InvTyp, invtaxrt, itname, invno, InvgatDate, hsncode, rt, totwt, BefTcsAmt, amtafttax, amtaftd, unetwt, tcsamtit, snoinv, tokenno, shipstatenm, PrNm, ShipTradeNm, trdtid, InvIdNew2, InvCd, InvAmtaftroff, salestatus, emptywt, grosswt, RoytNo, saletyp, SaleUnit, TaxAmt, SnoSale, InvoiceNo, ENTRYDt, BuyNo, TaxNo, Taxrt, MatNo, MatRt, SaleWt, SaleWtAmt, EntryBy, TaxNm, matnm, supfrm, Amt, InvAmt, vehno, InvIdNew, InvDt, tinnop, loctn, HSNCd, GSTCd, sgstrt, cgstrt, igstrt, sgstamt, cgstamt, igstamt, roff, gstdestncd, PartyGstCd, GSTStCdC, GSTStCd, finyr, deladd1, deladd2, AddLn1, AddLn2, city, bstate, pincd, ShipStCd, ShipPinCd, destntn, ShipCity, ShippAdd1, ShipLegalNm, shipgstno, EInvStateNm, AckDtchar, irnnostr, acknostr, einvgen, mobno, emailoff, REMOD2, depotared, OthDet, printed, oURstnM, JUSTDT, justrem, Add1, Add2, add3, LedgLegalNm, BuyPinCd, GStMobNo, supemail, OurGStNo, OurLegalNm, OurAdd1, OurAdd2, OurPinCd, OurPh, ourstatenm}
+            row0.ItemArray = columnValuesArray
+            Me.Rows.Add(row0)
+            Return row0
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As vw_saledatamastDataTable = CType(MyBase.Clone,vw_saledatamastDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New vw_saledatamastDataTable()
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "16.0.0.0")>  _
+        Friend Sub InitVars()
+            Me.columnCrDrRem = MyBase.Columns("CrDrRem")
+            Me.columnInvTyp = MyBase.Columns("InvTyp")
+            Me.columninvtaxrt = MyBase.Columns("invtaxrt")
+            Me.columnitname = MyBase.Columns("itname")
+            Me.columninvno = MyBase.Columns("invno")
+            Me.columnInvgatDate = MyBase.Columns("InvgatDate")
+            Me.columnhsncode = MyBase.Columns("hsncode")
+            Me.columnrt = MyBase.Columns("rt")
+            Me.columntotwt = MyBase.Columns("totwt")
+            Me.columnBefTcsAmt = MyBase.Columns("BefTcsAmt")
+            Me.columnamtafttax = MyBase.Columns("amtafttax")
+            Me.columnamtaftd = MyBase.Columns("amtaftd")
+            Me.columnunetwt = MyBase.Columns("unetwt")
+            Me.columntcsamtit = MyBase.Columns("tcsamtit")
+            Me.columnsnoinv = MyBase.Columns("snoinv")
+            Me.columntokenno = MyBase.Columns("tokenno")
+            Me.columnshipstatenm = MyBase.Columns("shipstatenm")
+            Me.columnPrNm = MyBase.Columns("PrNm")
+            Me.columnShipTradeNm = MyBase.Columns("ShipTradeNm")
+            Me.columntrdtid = MyBase.Columns("trdtid")
+            Me.columnInvIdNew2 = MyBase.Columns("InvIdNew2")
+            Me.columnInvCd = MyBase.Columns("InvCd")
+            Me.columnInvAmtaftroff = MyBase.Columns("InvAmtaftroff")
+            Me.columnsalestatus = MyBase.Columns("salestatus")
+            Me.columnemptywt = MyBase.Columns("emptywt")
+            Me.columngrosswt = MyBase.Columns("grosswt")
+            Me.columnRoytNo = MyBase.Columns("RoytNo")
+            Me.columnsaletyp = MyBase.Columns("saletyp")
+            Me.columnSaleUnit = MyBase.Columns("SaleUnit")
+            Me.columnTaxAmt = MyBase.Columns("TaxAmt")
+            Me.columnSnoSale = MyBase.Columns("SnoSale")
+            Me.columnInvoiceNo = MyBase.Columns("InvoiceNo")
+            Me.columnENTRYDt = MyBase.Columns("ENTRYDt")
+            Me.columnBuyNo = MyBase.Columns("BuyNo")
+            Me.columnTaxNo = MyBase.Columns("TaxNo")
+            Me.columnTaxrt = MyBase.Columns("Taxrt")
+            Me.columnMatNo = MyBase.Columns("MatNo")
+            Me.columnMatRt = MyBase.Columns("MatRt")
+            Me.columnSaleWt = MyBase.Columns("SaleWt")
+            Me.columnSaleWtAmt = MyBase.Columns("SaleWtAmt")
+            Me.columnEntryBy = MyBase.Columns("EntryBy")
+            Me.columnTaxNm = MyBase.Columns("TaxNm")
+            Me.columnmatnm = MyBase.Columns("matnm")
+            Me.columnsupfrm = MyBase.Columns("supfrm")
+            Me.columnAmt = MyBase.Columns("Amt")
+            Me.columnInvAmt = MyBase.Columns("InvAmt")
+            Me.columnvehno = MyBase.Columns("vehno")
+            Me.columnInvIdNew = MyBase.Columns("InvIdNew")
+            Me.columnInvDt = MyBase.Columns("InvDt")
+            Me.columntinnop = MyBase.Columns("tinnop")
+            Me.columnloctn = MyBase.Columns("loctn")
+            Me.columnHSNCd = MyBase.Columns("HSNCd")
+            Me.columnGSTCd = MyBase.Columns("GSTCd")
+            Me.columnsgstrt = MyBase.Columns("sgstrt")
+            Me.columncgstrt = MyBase.Columns("cgstrt")
+            Me.columnigstrt = MyBase.Columns("igstrt")
+            Me.columnsgstamt = MyBase.Columns("sgstamt")
+            Me.columncgstamt = MyBase.Columns("cgstamt")
+            Me.columnigstamt = MyBase.Columns("igstamt")
+            Me.columnroff = MyBase.Columns("roff")
+            Me.columngstdestncd = MyBase.Columns("gstdestncd")
+            Me.columnPartyGstCd = MyBase.Columns("PartyGstCd")
+            Me.columnGSTStCdC = MyBase.Columns("GSTStCdC")
+            Me.columnGSTStCd = MyBase.Columns("GSTStCd")
+            Me.columnfinyr = MyBase.Columns("finyr")
+            Me.columndeladd1 = MyBase.Columns("deladd1")
+            Me.columndeladd2 = MyBase.Columns("deladd2")
+            Me.columnAddLn1 = MyBase.Columns("AddLn1")
+            Me.columnAddLn2 = MyBase.Columns("AddLn2")
+            Me.columncity = MyBase.Columns("city")
+            Me.columnbstate = MyBase.Columns("bstate")
+            Me.columnpincd = MyBase.Columns("pincd")
+            Me.columnShipStCd = MyBase.Columns("ShipStCd")
+            Me.columnShipPinCd = MyBase.Columns("ShipPinCd")
+            Me.columndestntn = MyBase.Columns("destntn")
+            Me.columnShipCity = MyBase.Columns("ShipCity")
+            Me.columnShippAdd1 = MyBase.Columns("ShippAdd1")
+            Me.columnShipLegalNm = MyBase.Columns("ShipLegalNm")
+            Me.columnshipgstno = MyBase.Columns("shipgstno")
+            Me.columnEInvStateNm = MyBase.Columns("EInvStateNm")
+            Me.columnAckDtchar = MyBase.Columns("AckDtchar")
+            Me.columnirnnostr = MyBase.Columns("irnnostr")
+            Me.columnacknostr = MyBase.Columns("acknostr")
+            Me.columneinvgen = MyBase.Columns("einvgen")
+            Me.columnmobno = MyBase.Columns("mobno")
+            Me.columnemailoff = MyBase.Columns("emailoff")
+            Me.columnREMOD2 = MyBase.Columns("REMOD2")
+            Me.columndepotared = MyBase.Columns("depotared")
+            Me.columnOthDet = MyBase.Columns("OthDet")
+            Me.columnprinted = MyBase.Columns("printed")
+            Me.columnoURstnM = MyBase.Columns("oURstnM")
+            Me.columnJUSTDT = MyBase.Columns("JUSTDT")
+            Me.columnjustrem = MyBase.Columns("justrem")
+            Me.columnAdd1 = MyBase.Columns("Add1")
+            Me.columnAdd2 = MyBase.Columns("Add2")
+            Me.columnadd3 = MyBase.Columns("add3")
+            Me.columnLedgLegalNm = MyBase.Columns("LedgLegalNm")
+            Me.columnBuyPinCd = MyBase.Columns("BuyPinCd")
+            Me.columnGStMobNo = MyBase.Columns("GStMobNo")
+            Me.columnsupemail = MyBase.Columns("supemail")
+            Me.columnOurGStNo = MyBase.Columns("OurGStNo")
+            Me.columnOurLegalNm = MyBase.Columns("OurLegalNm")
+            Me.columnOurAdd1 = MyBase.Columns("OurAdd1")
+            Me.columnOurAdd2 = MyBase.Columns("OurAdd2")
+            Me.columnOurPinCd = MyBase.Columns("OurPinCd")
+            Me.columnOurPh = MyBase.Columns("OurPh")
+            Me.columnourstatenm = MyBase.Columns("ourstatenm")
+        End Sub
+        
+    End Class
+    
+End Class
