@@ -414,6 +414,11 @@ Public Class BuyerMaster
                 txtgststcd.Text = 0
             End Try
             Try
+                txtcrlt.Text = DataReader.Item("crlt")
+            Catch ex As Exception
+                txtcrlt.Text = ""
+            End Try
+            Try
                 ' The balance is shown without its sign; the sign comes back through the Dr/Cr
                 ' box. Example: -1500 shows as 1500 with Cr. Only a positive balance selects Dr;
                 ' zero or negative selects Cr.
@@ -676,7 +681,7 @@ Public Class BuyerMaster
 
             ' Matches every row for this buyer and location. The affected count is not checked, so
             ' the success message also appears when no row exists yet; Save Details creates it.
-            str = "update tblshipsupdet set ShippAdd2=@ShippAdd2,ShipStNm=@ShipStNm,shipgstno=@shipgstno, ShipLegalNm=@ShipLegalNm ,ShipTradeNm=@ShipTradeNm,ShippAdd1=@ShippAdd1 ,ShipCity=@ShipCity where destntn=@destntn and buyid=@BuyId "
+            str = "update tblshipsupdet set ShippAdd2=@ShippAdd2,ShipStNm=@ShipStNm,shipgstno=@shipgstno, ShipLegalNm=@ShipLegalNm ,ShipTradeNm=@ShipTradeNm,ShippAdd1=@ShippAdd1 ,ShipCity=@ShipCity,ShipPinCd=@ShipPinCd,ShipStCd=@ShipStCd where destntn=@destntn and buyid=@BuyId "
 
             Dim cmd10 As SqlCommand = New SqlCommand(str, conn)
             cmd10.Parameters.AddWithValue("@ShippAdd2", Trim(txtshipadd2.Text))
@@ -743,7 +748,7 @@ Public Class BuyerMaster
                 txtshipadd2.Text = ""
             End Try
             Try
-                cbshipstate.SelectedIndex = cbshipstate.FindStringExact(DataReader.Item("[State]"))
+                cbshipstate.SelectedIndex = cbshipstate.FindStringExact(DataReader.Item("State"))
             Catch ex As Exception
                 cbshipstate.SelectedIndex = -1
             End Try
@@ -818,7 +823,7 @@ Public Class BuyerMaster
                 txtAddLn2.Text = ""
             End Try
             Try
-                cmbState.SelectedIndex = cmbState.FindStringExact(DataReader.Item("[State]"))
+                cmbState.SelectedIndex = cmbState.FindStringExact(DataReader.Item("State"))
             Catch ex As Exception
                 cmbState.SelectedIndex = -1
             End Try
@@ -877,7 +882,7 @@ Public Class BuyerMaster
         ' The service is called even when the cache lookup above found the number. On success its
         ' values overwrite what shogtstdet filled in, and another tblgstDet row is inserted for
         ' the same number.
-        Dim client As New RestClient("https://gsp.alankitgst.com/commonapi/v1.1/search?gstin=" & gstno & "&action=TP")
+        Dim client As New RestClient(System.Configuration.ConfigurationManager.AppSettings("GstSearchUrl") & "?gstin=" & gstno & "&action=TP")
         client.Timeout = -1
         Dim request As New RestRequest(Method.GET)
         request.AddHeader("ocp-apim-subscription-key", "YOUR_SUBSCRIPTION_KEY")
@@ -1004,7 +1009,7 @@ Public Class BuyerMaster
         End If
 
         If conn.State = ConnectionState.Open Then conn.Close()
-        Dim client As New RestClient("https://gsp.alankitgst.com/commonapi/v1.1/search?gstin=" & gstno & "&action=TP")
+        Dim client As New RestClient(System.Configuration.ConfigurationManager.AppSettings("GstSearchUrl") & "?gstin=" & gstno & "&action=TP")
         client.Timeout = -1
         Dim request As New RestRequest(Method.GET)
         request.AddHeader("ocp-apim-subscription-key", "YOUR_SUBSCRIPTION_KEY")
@@ -1288,6 +1293,8 @@ Public Class BuyerMaster
             Dim gget = res.Substring(res.IndexOf(tosearch))
             Dim startindex = gget.IndexOf(tosearch)
             Dim endidx = gget.IndexOf(",")
+            ' The last key of the text has no comma after it: its value runs to the end.
+            If endidx < 0 Then endidx = gget.Length
             ' A value that itself contains a comma is cut at that comma. Colons and quotes inside
             ' a value are removed along with the separators.
             retval = gget.Substring(startindex, endidx)
@@ -1297,9 +1304,8 @@ Public Class BuyerMaster
         Catch ex As Exception
 
         End Try
-        ' If the key is absent, IndexOf gives -1 and Substring throws; the same happens when no
-        ' comma follows the key. retval then stays Nothing, which a TextBox shows as an empty
-        ' string.
+        ' If the key is absent, IndexOf gives -1 and Substring throws. retval then stays Nothing,
+        ' which a TextBox shows as an empty string.
         Return retval
     End Function
     ''' <summary>

@@ -153,6 +153,7 @@ Public Module CameraSettingsStore
     Private Sub EnsureCameraSettingsTable(connection As SqlConnection)
         Using command As New SqlCommand("IF OBJECT_ID('dbo.tbl_CameraSettings', 'U') IS NULL BEGIN CREATE TABLE dbo.tbl_CameraSettings (" &
                                         "MachineName varchar(128) NOT NULL PRIMARY KEY, " &
+                                        "Username varchar(128) NULL, " &
                                         "CameraHost varchar(100) NULL, " &
                                         "CameraPort int NULL, " &
                                         "CameraUser varchar(100) NULL, " &

@@ -339,6 +339,7 @@ Public Class CashRec
                 txtrem.Text = ""
                 cbTyp.SelectedIndex = 0
                 bindgridsales()
+                shobal()
             Catch ex As Exception
                 transaction.Rollback()
                 If conn.State = ConnectionState.Open Then
@@ -440,6 +441,7 @@ Public Class CashRec
                 txtrem.Text = ""
                 cbTyp.SelectedIndex = 0
                 bindgridsales()
+                shobal()
             Catch ex As Exception
                 transaction.Rollback()
                 If conn.State = ConnectionState.Open Then
@@ -565,6 +567,7 @@ Public Class CashRec
                     MsgBox("Receiving Removed Successfully")
                 End If
                 bindgridsales()
+                shobal()
             Catch ex As Exception
                 transaction.Rollback()
                 If conn.State = ConnectionState.Open Then

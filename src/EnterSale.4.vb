@@ -65,7 +65,7 @@ Partial Public Class EnterSale
                     lbllastinv.Text = (dr.Item(0))
 
                 Catch ex As Exception
-                    tbrt.Text = 0
+                    lbllastinv.Text = ""
                 End Try
             End If
         Catch ex As Exception
@@ -246,8 +246,101 @@ Partial Public Class EnterSale
         shomatrt2()
     End Sub
     Sub shomatrt2()
+        Try
+            ' The rate this buyer last paid for the material. When no row matches, tbrt keeps its
+            ' text, and a NULL rate reads as 0.
+            Dim cmd As New SqlCommand("select isnull(MatRt,0) as Rt from  vw_MatRtDet where MatId=@sno and BuyId=@BuyId")
+            cmd.Connection = conn
+            conn.Open()
+            cmd.Parameters.AddWithValue("@sno", Val(cmbMatrl.SelectedValue))
+            cmd.Parameters.AddWithValue("@BuyId", Val(cmbBuyer.SelectedValue))
+            Dim sdr As SqlDataReader = cmd.ExecuteReader
+            If sdr.Read Then
+                Try
+                    tbrt.Text = sdr("rt")
+                Catch ex As Exception
+                End Try
+            End If
+        Catch ex As Exception
 
+        End Try
+        If conn.State = ConnectionState.Open Then conn.Close()
+    End Sub
 
+    ''' <summary>
+    ''' Looks up the ship-to party's GSTIN: a stored match in tblgstDet fills the shipping fields
+    ''' first, then the GST search service fills them again and its answer is stored in tblgstDet.
+    ''' </summary>
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
+        Dim tmp1 As String = txtshipgstcd.Text
+        If conn.State = ConnectionState.Open Then conn.Close()
+        cmdsql = New SqlCommand("Select Count(*) from [tblgstDet] where gstno=@gstno", conn)
+        cmdsql.Parameters.AddWithValue("@gstno", Trim(txtshipgstcd.Text))
+        conn.Open()
+        DataReader = cmdsql.ExecuteReader()
+        If DataReader.Read() Then
+            If DataReader(0) > 0 Then
+                If conn.State = ConnectionState.Open Then conn.Close()
+                shogtstshipdet()
+            End If
+        End If
+        If conn.State = ConnectionState.Open Then conn.Close()
+        Dim client = New RestClient(System.Configuration.ConfigurationManager.AppSettings("GstSearchUrl") & "?gstin=" & tmp1 & "&action=TP")
+        client.Timeout = -1
+        Dim request = New RestRequest(Method.GET)
+        request.AddHeader("ocp-apim-subscription-key", "YOUR_SUBSCRIPTION_KEY")
+        request.AddHeader("Encryption", "Yes")
+        request.AlwaysMultipartFormData = True
+        Dim response As IRestResponse = client.Execute(request)
+        ' Only HTTP 200 with a body is handled; anything else ends here with no message.
+        If response.StatusCode.ToString = "OK" Then
+            If response.Content <> "" Then
+                Dim GSTResp As ResponseData = JsonConvert.DeserializeObject(Of ResponseData)(response.Content)
+                Dim Status As String = GSTResp.status_cd
+                If Status = 0 Then
+                    MsgBox("InValid GST Number")
+                    Exit Sub
+                End If
+                Dim decodedSDATA As String = System.Text.Encoding.UTF8.GetString(System.Convert.FromBase64String(GSTResp.data))
+                Dim decSData As Object = getPlainString(decodedSDATA)
+                txtshiplegalnm.Text = getResultStr(decSData, "tradeNam")
+                txtshiptradenm.Text = getResultStr(decSData, "lgnm")
+                txtShipadd.Text = getResultStr(decSData, "loc")
+                txtshipadd2.Text = getResultStr(decSData, "stj") + ", " + getResultStr(decSData.ToString.Substring(decSData.ToString.IndexOf("pradr")), "st")
+                Try
+                    cbshipstate.SelectedIndex = cbshipstate.FindStringExact(getResultStr(decSData, "stcd"))
+                Catch ex As Exception
+                    cbshipstate.SelectedIndex = -1
+                End Try
+                txtshipcity.Text = getResultStr(decSData, "loc")
+                txtshippincd.Text = getResultStr(decSData, "pncd")
+                LBLSTATUS.Text = getResultStr(decSData, "sts")
+                txtshipstcd.Text = txtshipgstcd.Text.Substring(0, 2)
+                If conn.State = ConnectionState.Open Then conn.Close()
+                conn.Open()
+                Dim sqlTrans As SqlTransaction = conn.BeginTransaction()
+                Try
+                    Dim cmd As SqlCommand = New SqlCommand("insert into tblgstDet (gstno ,LegalNm , TradeNm ,Addln1 ,AddLn2 ,[State] ,CityNm ,GStatus ,PinCd ,STCd ) values (@gstno ,@LegalNm , @TradeNm ,@Addln1 ,@AddLn2 ,@State ,@CityNm ,@GStatus ,@PinCd ,@STCd )", conn)
+                    cmd.Parameters.AddWithValue("@GStatus", Trim(LBLSTATUS.Text))
+                    cmd.Parameters.AddWithValue("@TradeNm", Trim(txtshiptradenm.Text))
+                    cmd.Parameters.AddWithValue("@LegalNm", Trim(txtshiplegalnm.Text))
+                    cmd.Parameters.AddWithValue("@STCd", Val(txtshipstcd.Text))
+                    cmd.Parameters.AddWithValue("@gstno", Trim(txtshipgstcd.Text))
+                    cmd.Parameters.AddWithValue("@Addln1", Trim(txtShipadd.Text))
+                    cmd.Parameters.AddWithValue("@AddLn2", Trim(txtshipadd2.Text))
+                    cmd.Parameters.AddWithValue("@State", Trim(cbshipstate.Text))
+                    cmd.Parameters.AddWithValue("@CityNm", UCase(Trim(txtshipcity.Text)))
+                    cmd.Parameters.AddWithValue("@PinCd", Trim(txtshippincd.Text))
+                    cmd.Transaction = sqlTrans
+                    cmd.ExecuteNonQuery()
+                    sqlTrans.Commit()
+                Catch ex As Exception
+                    ' A failed insert is rolled back silently; the screen keeps the service values.
+                    sqlTrans.Rollback()
+                End Try
+                If conn.State = ConnectionState.Open Then conn.Close()
+            End If
+        End If
     End Sub
 
     ''' <summary>

@@ -275,6 +275,25 @@ Partial Public Class EnterSale
                 End If
 
                 If GSTCd.Length = 15 Then
+                    Try
+                        Dim idnew As Integer = getsaleid()
+                        Dim irnno As String = generate_IRN_QR()
+                        If irnno.Split("%"c)(2) = "" Then
+                            MsgBox("E-Invoice not generated: " & irnno.Split("%"c)(3))
+                        Else
+                            Dim crp As New EInvP
+                            Dim ds39 As New DataSet1
+                            ds39.EnforceConstraints = False
+                            Dim da3 As New SqlDataAdapter("Select * from vw_prQrCodeEinvDet where snoinv=@snoinv", conn2)
+                            da3.SelectCommand.Parameters.AddWithValue("@snoinv", idnew)
+                            da3.Fill(ds39, "vw_prQrCodeEinvDet")
+                            da3.Dispose()
+                            crp.SetDataSource(ds39)
+                            crp.PrintToPrinter(3, True, 0, 0)
+                        End If
+                    Catch ex As Exception
+                        MsgBox(ex.Message)
+                    End Try
                 End If
                 MsgBox("Sale Saved Successfully")
                 If conn2.State = ConnectionState.Open Then
@@ -421,9 +440,35 @@ hh:
         End If
 
     End Function
+    ''' <summary>
+    ''' Sums the sale invidnew (set by getsaleid) into the e-invoice totals and generates its IRN
+    ''' and QR through invoice_api_test; returns its "QR%invoice%IRN%errors" text.
+    ''' </summary>
     Public Function generate_IRN_QR() As String
-
-
+        totsalewt = 0
+        InvIGSTAmt = 0
+        InvTcsTAmt = 0
+        InvCGSTAmt = 0
+        InvSGSTAmt = 0
+        totInvAmtwithTax = 0
+        totInvAssVal = 0
+        If conn2.State = ConnectionState.Open Then conn2.Close()
+        cmd2 = New SqlCommand("select 0 as InvTcsAmt,isnull(sum(salewtamt),0) as amtaftd,isnull(sum(invamtaftroff),0) as amtafttax,isnull(sum(salewt),0) as TotWt,round(isnull(sum(igstamt),0),2) as InvIGSTAmt,round(isnull(sum(cgstamt),0),2) as InvCGSTAmt,round(isnull(sum(sgstamt),0),2) as InvSGSTAmt from vw_saledetgst where snosale=@snosale", conn2)
+        cmd2.Parameters.AddWithValue("@snosale", invidnew)
+        conn2.Open()
+        dr = cmd2.ExecuteReader()
+        If dr.Read() Then
+            InvTcsTAmt = dr.Item("InvTcsAmt")
+            totInvAssVal = dr.Item("amtaftd")
+            totInvAmtwithTax = dr.Item("amtafttax")
+            totsalewt = dr.Item("TotWt")
+            InvIGSTAmt = dr.Item("InvIGSTAmt")
+            InvCGSTAmt = dr.Item("InvCGSTAmt")
+            InvSGSTAmt = dr.Item("InvSGSTAmt")
+        End If
+        If conn2.State = ConnectionState.Open Then conn2.Close()
+        Dim invapilocal As New invoice_api_test
+        Return invapilocal.auth_token(PWdLsc, GetSalesDataeinv())
     End Function
 
     ''' <summary>

@@ -18,7 +18,7 @@ Partial Public Class EnterSale
         If conn2.State = ConnectionState.Open Then
             conn2.Close() 'close connection
         End If
-        cmdsql = New SqlCommand("Select max(invidnew) from tbl_saleDataMast where  buyno=@KaantaNo and username=@username", conn2)
+        cmdsql = New SqlCommand("Select max(snosale) from tbl_saleDataMast where  buyno=@KaantaNo and username=@username", conn2)
         cmdsql.Parameters.Add(New System.Data.SqlClient.SqlParameter("@kaantano", cmbBuyer.SelectedValue))
         cmdsql.Parameters.Add(New System.Data.SqlClient.SqlParameter("@username", General.username))
         conn2.Open()
@@ -402,7 +402,7 @@ Partial Public Class EnterSale
             End Try
             Try
                 ' FindStringExact returns -1 when no item matches, which clears the selection.
-                cbshipstate.SelectedIndex = cbshipstate.FindStringExact(DataReader.Item("[State]"))
+                cbshipstate.SelectedIndex = cbshipstate.FindStringExact(DataReader.Item("State"))
             Catch ex As Exception
                 cbshipstate.SelectedIndex = -1
             End Try

@@ -104,10 +104,10 @@ Partial Public Class EnterSale
         Dim resStr As String
         Try
             ' If tosearch is absent, IndexOf gives -1 and Substring throws, so resStr stays
-            ' Nothing. If no comma follows, the second Substring throws and the unstripped tail is
-            ' returned.
+            ' Nothing. The last key has no comma after it: its value runs to the end.
             resStr = res.Substring(res.IndexOf(tosearch))
             Dim commaIndex As Integer = resStr.IndexOf(",")
+            If commaIndex < 0 Then commaIndex = resStr.Length
             Dim startIndex As Integer = resStr.IndexOf(tosearch)
             ' startIndex is 0 here, so commaIndex works as the length. For example,
             ' "x:1,code:AB12,y:2" searched for "code" yields "code:AB12", then "AB12".

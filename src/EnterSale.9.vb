@@ -91,7 +91,7 @@ Partial Public Class EnterSale
 
         Try
             If conn2.State = ConnectionState.Open Then conn2.Close()
-            Using cmd As New SqlClient.SqlCommand("SELECT TOP 1 InImgPath1, InImgPath2 FROM tbl_saleDataMastIn WHERE sno=@sno and  username=@username", conn2)
+            Using cmd As New SqlClient.SqlCommand("SELECT TOP 1 InImgPath1, InImgPath2 FROM tbl_saleDataMastIn WHERE sno=(SELECT max(InSno) FROM tbl_saleDataMast WHERE invidnew=@sno and invtyp='INV' and username=@username) and  username=@username", conn2)
                 cmd.Parameters.AddWithValue("@sno", Val(snoText))
                 ' With DBNull the username equality never matches, so no photos load.
                 cmd.Parameters.AddWithValue("@username", If(CObj(General.username), DBNull.Value))

@@ -37,7 +37,7 @@ Partial Public Class Form1
         End If
         If conn2.State = ConnectionState.Open Then conn2.Close()
 
-        Dim client3 As New RestClient("https://gsp.alankitgst.com/commonapi/v1.1/search?gstin=" & gstcd & "&action=TP")
+        Dim client3 As New RestClient(System.Configuration.ConfigurationManager.AppSettings("GstSearchUrl") & "?gstin=" & gstcd & "&action=TP")
         client3.Timeout = -1
         Dim request3 As New RestRequest(Method.GET)
         request3.AddHeader("ocp-apim-subscription-key", "YOUR_SUBSCRIPTION_KEY")

@@ -216,14 +216,14 @@ Partial Public Class Form1
     Public Function generate_IRN_QR() As String
         Dim ackno As String = ""
         Dim dt1 As New DataTable
-        ' General.invtyp must be set before this call. Only INV goes to the invoice class; any
-        ' other value, including empty, goes to the credit/debit note class.
+        ' General.invtyp must be set before this call: invoice_api_test sends it as the document
+        ' type, for invoices and for credit/debit notes alike.
         If General.invtyp = "INV" Then
             Dim obj As New invoice_api_test
             ackno = obj.auth_token(General.PWdLsc, GetSalesData())
 
         Else
-            Dim objCDN As New invoice_api_testCDN
+            Dim objCDN As New invoice_api_test
             ackno = objCDN.auth_token(General.PWdLsc, GetSalesData())
 
         End If

@@ -196,7 +196,7 @@ Partial Public Class Form1
         If conn2.State = ConnectionState.Open Then conn2.Close()
 
 
-        Dim client = New RestClient("https://gsp.alankitgst.com/commonapi/v1.1/search?gstin=" & gstno & "&action=TP")
+        Dim client = New RestClient(System.Configuration.ConfigurationManager.AppSettings("GstSearchUrl") & "?gstin=" & gstno & "&action=TP")
         client.Timeout = -1
         Dim request = New RestRequest(Method.GET)
         request.AddHeader("ocp-apim-subscription-key", "YOUR_SUBSCRIPTION_KEY")

@@ -162,7 +162,7 @@ Public Class FrmMaster
                 myReportDocument.SetDataSource(ds)
 
                 ' 🔹 Step 5: Create filename including invno
-                Dim filename As String = "EINV_" & invno.ToString() & "_PrintDate_" & DateTime.Now.ToString("yyyyMMdd_HHmmss") & ".pdf"
+                Dim filename As String = "EINV_" & invno.Replace("/", "-") & "_PrintDate_" & DateTime.Now.ToString("yyyyMMdd_HHmmss") & ".pdf"
                 Dim filepath As String = Path.Combine(folderPath, filename)
 
                 ' 🔹 Step 6: Export to PDF

@@ -139,11 +139,8 @@ Public Class Invoice_IRN
         Public Property AssAmt As Single
         Public Property GstRt As Single
         Public Property IgstAmt As Single
-        ''' <summary>
-        ''' Int32 holds whole numbers only, so this amount cannot carry a fractional part.
-        ''' </summary>
-        Public Property CgstAmt As Int32
-        Public Property SgstAmt As Int32
+        Public Property CgstAmt As Single
+        Public Property SgstAmt As Single
         Public Property CesRt As Int32
         Public Property CesAmt As Single
         Public Property CesNonAdvlAmt As Int32
@@ -192,13 +189,13 @@ Public Class Invoice_IRN
     End Class
     Public Class ValDtls
         Public Property AssVal As Single
-        Public Property CgstVal As Int32
-        Public Property SgstVal As Int32
+        Public Property CgstVal As Single
+        Public Property SgstVal As Single
         Public Property IgstVal As Single
         Public Property CesVal As Single
         Public Property StCesVal As Single
         Public Property Discount As Int32
-        Public Property OthChrg As Int32
+        Public Property OthChrg As Single
         Public Property RndOffAmt As Single
         ''' <summary>
         ''' Whole-number total, while TotInvValFc and RndOffAmt beside it are Single.

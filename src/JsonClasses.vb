@@ -108,3 +108,21 @@ Public Class BuyerDtls
     Public Property Ph As String
     Public Property Em As String
 End Class
+
+Public Class Root_IRN
+    Public Property Version As String
+    Public Property TranDtls As TranDtls
+    Public Property DocDtls As DocDtls
+    Public Property SellerDtls As SellerDtls
+    Public Property BuyerDtls As BuyerDtls
+    Public Property DispDtls As Invoice_IRN.DispDtls
+    Public Property ShipDtls As Invoice_IRN.ShipDtls
+    Public Property ItemList As List(Of Invoice_IRN.Itemlist)
+    Public Property ValDtls As Invoice_IRN.ValDtls
+    Public Property RefDtls As RefDtls
+End Class
+
+Public Class RefDtls
+    Public Property InvRm As String
+    Public Property PrecDocDtls As List(Of Invoice_IRN.PrecDocDtls)
+End Class

@@ -133,7 +133,7 @@ Public Module PortSettingsStore
         port.RtsEnable = settings.RtsEnable
         port.DtrEnable = settings.DtrEnable
         port.ReadTimeout = settings.ReadTimeout
-        port.ReceivedBytesThreshold = settings.ReceivedBytesThreshold
+        If settings.ReceivedBytesThreshold <> 1 Then port.ReceivedBytesThreshold = settings.ReceivedBytesThreshold ' 1 is the port's own default; Mono's setter is not implemented
     End Sub
 
     ''' <summary>

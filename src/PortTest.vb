@@ -242,7 +242,7 @@ Public Class PortTest
         SerialPort1.RtsEnable = settings.RtsEnable
         SerialPort1.DtrEnable = settings.DtrEnable
         SerialPort1.ReadTimeout = settings.ReadTimeout
-        SerialPort1.ReceivedBytesThreshold = settings.ReceivedBytesThreshold
+        If settings.ReceivedBytesThreshold <> 1 Then SerialPort1.ReceivedBytesThreshold = settings.ReceivedBytesThreshold
     End Sub
 
     ''' <summary>

@@ -5,7 +5,7 @@ Imports System.Data.SqlClient
 ''' the public fields below, which the rest of the program reads at run time.
 ''' </summary>
 Public Module WeighbridgeApiSettingsStore
-    Private Const DefaultWeighbridgeBaseUrl As String = "https://eravanna.ukmdtss.in/"
+    Private ReadOnly DefaultWeighbridgeBaseUrl As String = If(System.Configuration.ConfigurationManager.AppSettings("WeighbridgeApiBaseUrl"), "https://eravanna.ukmdtss.in/")
     ''' <summary>
     ''' The machine name is read once when the module is first used, and trimmed to match the stored
     ''' key.

@@ -449,7 +449,7 @@ Partial Public Class frmCRNDBN
 
         Dim qcoderesult As String = ""
         Dim dt As New DataTable
-        Dim invapilocal As New invoice_api_testCDN
+        Dim invapilocal As New invoice_api_test
         Dim salesdata = GetSalesDataeinv()
         ' The result of auth_token is returned unchanged and becomes irnno in btnSave_Click.
         qcoderesult = invapilocal.auth_token(PWdLsc, salesdata)

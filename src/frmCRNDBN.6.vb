@@ -35,7 +35,7 @@ Partial Public Class frmCRNDBN
             If conn.State = ConnectionState.Open Then conn.Close()
         End If
         If conn.State = ConnectionState.Open Then conn.Close()
-        Dim client = New RestClient("https://gsp.alankitgst.com/commonapi/v1.1/search?gstin=" & tmp1 & "&action=TP")
+        Dim client = New RestClient(System.Configuration.ConfigurationManager.AppSettings("GstSearchUrl") & "?gstin=" & tmp1 & "&action=TP")
         client.Timeout = -1
         Dim request = New RestRequest(Method.GET)
         request.AddHeader("ocp-apim-subscription-key", "YOUR_SUBSCRIPTION_KEY")

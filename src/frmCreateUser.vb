@@ -194,7 +194,7 @@ Public Class frmCreateUser
                 cmdstr = "update tblUsersac2 set pwd=@pwd where username=@username"
 
                 Dim cmd As New SqlCommand(cmdstr, conn)
-                cmd.Parameters.AddWithValue("@username", txtuname.Text)
+                cmd.Parameters.AddWithValue("@username", username)
                 cmd.Parameters.AddWithValue("@pwd", Trim(txtpwd1.Text))
 
                 cmd.Transaction = trans
@@ -229,9 +229,9 @@ Public Class frmCreateUser
     End Sub
     Sub bindaddress()
         Try
-            dgitems.DataSource = bindingSource1
-
             GetData("select  OurGStNo ,OurLegalNm ,OurAdd1 ,OurAdd2 ,OurLoc ,OurPinCd,OurStCd ,OurPh ,OurEmail from tblEInvMast where username=@username ")
+            ' Bound after the fill: Mono's grid takes its columns only from a filled source.
+            dgitems.DataSource = bindingSource1
 
         Catch ex As Exception
 

@@ -79,8 +79,13 @@ Public Class frmMain
         DebitCreditNoteToolStripMenuItem.Enabled = False
         ' Runs before the role check, so role settings apply to the final menu set.
         EnsureCpPlusAndWeighbridgeMenus()
-        ' Only these three items depend on the role. Other items keep their designer Enabled
-        ' state, for example LedgerStatement and EinvoiceReport stay disabled.
+        ' Only these three items depend on the role. The items the designer disables are open to
+        ' every user; their screens check the admin role themselves where it matters.
+        LedgerStatementToolStripMenuItem.Enabled = True
+        EinvoiceReportToolStripMenuItem.Enabled = True
+        EnterReceivingToolStripMenuItem.Enabled = True
+        ViewCancelledToolStripMenuItem.Enabled = True
+        Form1ToolStripMenuItem.Enabled = True
         If userrole = "admin" Then
             CreateUserToolStripMenuItem.Enabled = True
             EnterBuyerMasterToolStripMenuItem.Enabled = True
@@ -117,14 +122,24 @@ Public Class frmMain
     End Sub
 
     Private Sub ViewCancelledToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ViewCancelledToolStripMenuItem.Click
-
-
+        Dim VwSalesCan = New VwSalesCan()
+        VwSalesCan.MdiParent = Me
+        VwSalesCan.Show()
+        ViewCancelledToolStripMenuItem.Enabled = False
     End Sub
 
     Private Sub PaymengtsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PaymengtsToolStripMenuItem.Click
+        Dim CashRec = New CashRec()
+        CashRec.MdiParent = Me
+        CashRec.Show()
+        PaymengtsToolStripMenuItem.Enabled = False
     End Sub
 
     Private Sub ReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReportToolStripMenuItem.Click
+        Dim CashRecRep = New CashRecRep()
+        CashRecRep.MdiParent = Me
+        CashRecRep.Show()
+        ReportToolStripMenuItem.Enabled = False
     End Sub
 
     Private Sub CreateUserToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CreateUserToolStripMenuItem.Click
@@ -167,15 +182,24 @@ Public Class frmMain
     End Sub
 
     Private Sub DebitCreditNoteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DebitCreditNoteToolStripMenuItem.Click
+        Dim frmCRNDBN = New frmCRNDBN()
+        frmCRNDBN.MdiParent = Me
+        frmCRNDBN.Show()
+        DebitCreditNoteToolStripMenuItem.Enabled = False
     End Sub
 
     Private Sub RePrintReGenerateInvToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RePrintReGenerateInvToolStripMenuItem.Click
-
-
+        Dim Form1 = New Form1()
+        Form1.MdiParent = Me
+        Form1.Show()
+        RePrintReGenerateInvToolStripMenuItem.Enabled = False
     End Sub
 
     Private Sub BulkRePrintToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BulkRePrintToolStripMenuItem.Click
-
+        Dim FrmMaster = New FrmMaster()
+        FrmMaster.MdiParent = Me
+        FrmMaster.Show()
+        BulkRePrintToolStripMenuItem.Enabled = False
     End Sub
 
     ''' <summary>

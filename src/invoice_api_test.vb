@@ -54,7 +54,7 @@ Public Class invoice_api_test
     Public Function auth_token(password As String, ds_objBilling_Invoice As DataSet) As String
         Dim invoice_end As String = ""
         Dim irn_generete As String = ""
-        Dim client = New RestClient("https://www.alankitgst.com/eInvoiceGateway/eivital/v1.04/auth")
+        Dim client = New RestClient(System.Configuration.ConfigurationManager.AppSettings("EInvoiceGatewayUrl") & "eivital/v1.04/auth")
         Dim request = New RestRequest(Method.POST)
         request.AddHeader("Ocp-Apim-Subscription-Key", Ocp_Apim_Subscription_Key)
         request.AddHeader("Gstin", GSTIN)
@@ -132,7 +132,7 @@ Public Class invoice_api_test
     ''' </summary>
     Public Function generate_irn(autho_token As String, sek As String, dataSet As DataSet) As String
         Dim invoice_end As String = ""
-        Dim client = New RestClient("https://www.alankitgst.com/eInvoiceGateway/eicore/v1.03/Invoice")
+        Dim client = New RestClient(System.Configuration.ConfigurationManager.AppSettings("EInvoiceGatewayUrl") & "eicore/v1.03/Invoice")
         Dim request = New RestRequest(Method.POST)
         request.AddHeader("postman-token", postman_token)
         request.AddHeader("cache-control", "no-cache")
@@ -280,23 +280,24 @@ Public Class invoice_api_test
                 valDtls1.StCesVal = 0
                 valDtls1.Discount = 0
                 valDtls1.OthChrg = CDbl(TruncateDecimal(InvTcsTAmt, 2))
-                valDtls1.RndOffAmt = 0
                 Dim TotInvVal1 As Double = CDbl(TruncateDecimal(InvTcsTAmt, 2))
                 Dim TotInvVal2 As Double = 0
                 ' Convert.ToInt32 rounds half to even, so a total of 1234.50 is sent as 1234 and
-                ' 1235.50 as 1236. The fraction is dropped while RndOffAmt stays 0.
+                ' 1235.50 as 1236. RndOffAmt carries the difference.
                 valDtls1.TotInvVal = Convert.ToInt32(TotInvVal)
+                valDtls1.RndOffAmt = Math.Round(valDtls1.TotInvVal - TotInvVal, 2)
                 valDtls1.TotInvValFc = 0
                 rootobject.ValDtls = valDtls1
                 Dim refDtls As New RefDtls
                 refDtls.InvRm = "TEST"
-                Dim precDocDtls As New List(Of PrecDocDtl)
-                precDocDtls.Add(New PrecDocDtl With
+                Dim precDocDtls As New List(Of PrecDocDtls)
+                precDocDtls.Add(New PrecDocDtls With
             {
                 .InvNo = row("invno").ToString,
                 .InvDt = row("InvgatDate").ToString,
                 .OthRefNo = row("invno").ToString
             })
+                refDtls.PrecDocDtls = precDocDtls
                 rootobject.RefDtls = refDtls
             Next
         Catch ex As Exception
@@ -368,7 +369,7 @@ Public Class invoice_api_test
                             ' ECC level Q keeps the code readable with about a quarter of it
                             ' damaged. GetGraphic(5) draws each module as 5 by 5 pixels. The PNG
                             ' bytes go to tbl_einvDet.strqrc for the row matching snoinv.
-                            Dim qrCode As QRCodeGenerator.QRCode = qrGenerator.CreateQrCode(original_QR, QRCodeGenerator.ECCLevel.Q)
+                            Dim qrCode As New QRCode(qrGenerator.CreateQrCode(original_QR, QRCodeGenerator.ECCLevel.Q))
                             Dim qrCodeImage As Bitmap = qrCode.GetGraphic(5)
                             Dim mm() As Byte
                             Using ms As New IO.MemoryStream()
@@ -475,7 +476,8 @@ Public Class invoice_api_test
                     End If
                 Catch ex As Exception
                 End Try
-                invoice_end = "%%%" + error_details
+                ' A duplicate (2150) already holds the result fetched by its IRN above.
+                If invoice_end = "" Then invoice_end = "%%%" + error_details
             End If
         Else
             error_details += "IRN No is not generated, "
@@ -513,40 +515,38 @@ Public Class invoice_api_test
         Dim actorValue As String = CType(jwt, JsonWebToken).Actor
         Dim ctyvalue As String = CType(jwt, JsonWebToken).Cty
         Dim encodedvalue As String = CType(jwt, JsonWebToken).EncodedToken
-        Dim headersss As String = CType(jwt, JsonWebToken).Header.ToString
+        Dim headersss As String = Base64UrlEncoder.Decode(CType(jwt, JsonWebToken).EncodedHeader)
         Dim idvale As String = CType(jwt, JsonWebToken).Id
         Dim issudedvale As DateTime = CType(jwt, JsonWebToken).IssuedAt
         Dim issuervale As String = CType(jwt, JsonWebToken).Issuer
         Dim kidvale As String = CType(jwt, JsonWebToken).Kid
-        Dim payloadvale As String = CType(jwt, JsonWebToken).Payload.ToString
+        Dim payloadvale As String = Base64UrlEncoder.Decode(CType(jwt, JsonWebToken).EncodedPayload)
         Dim JsonObject = Newtonsoft.Json.Linq.JObject.Parse(payloadvale)
         Return JsonObject.ToString
     End Function
 
     ''' <summary>
     ''' Returns the payload of a dot-separated three-part token as indented JSON. The signature part
-    ''' is split off but not verified here. The header always gets "==" appended, so it decodes only
-    ''' when its length leaves remainder 2 when divided by 4. ASCII decoding turns any non-ASCII
-    ''' byte into '?'. Fewer than three parts throws IndexOutOfRangeException.
+    ''' is split off but not verified here. Header and payload are Base64url text decoded as UTF-8.
+    ''' Fewer than three parts throws IndexOutOfRangeException.
     ''' </summary>
     Public Shared Function Decode(token As String) As String
         Dim parts As String() = token.Split("."c)
         Dim header As String = parts(0)
         Dim payload As String = parts(1)
         Dim signature As String = parts(2)
-        Dim headerJson As String = Encoding.ASCII.GetString(Convert.FromBase64String(header + "=="))
+        Dim headerJson As String = Base64UrlEncoder.Decode(header)
         Dim headerData As Newtonsoft.Json.Linq.JObject = Newtonsoft.Json.Linq.JObject.Parse(headerJson)
-        Dim payloadJson As String = Encoding.ASCII.GetString(Convert.FromBase64String(payload))
+        Dim payloadJson As String = Base64UrlEncoder.Decode(payload)
         Dim payloadData As Newtonsoft.Json.Linq.JObject = Newtonsoft.Json.Linq.JObject.Parse(payloadJson)
         Return payloadData.ToString
     End Function
 
     ''' <summary>
-    ''' Same as Decode, but "==" is also appended to the payload before Base64 decoding.
+    ''' Like Decode, but standard Base64 with "==" appended to the payload before decoding.
     ''' Convert.FromBase64String needs a length that is a multiple of 4. This variant fits a payload
-    ''' whose length leaves remainder 2 (22 characters plus "==" gives 24), while Decode fits
-    ''' remainder 0. A remainder of 3, or any '-' or '_' character, makes both throw
-    ''' FormatException, so callers try one and fall back to the other.
+    ''' whose length leaves remainder 2 (22 characters plus "==" gives 24). A remainder of 0 or 3,
+    ''' or any '-' or '_' character, makes it throw FormatException, so callers fall back to Decode.
     ''' </summary>
     Public Shared Function Decode2(token As String) As String
         Dim parts As String() = token.Split("."c)
@@ -573,7 +573,7 @@ Public Class invoice_api_test
         Dim AckNo As Long
         Dim unsigend_Invoice As String = ""
         Dim validate_QRCode As String = ""
-        Dim uRL = "https://www.alankitgst.com/eInvoiceGateway/eicore/v1.04/Invoice/irn/" & irn & ""
+        Dim uRL = System.Configuration.ConfigurationManager.AppSettings("EInvoiceGatewayUrl") & "eicore/v1.04/Invoice/irn/" & irn & ""
         If uRL Is Nothing Then
             uRL = ""
         End If
