@@ -486,7 +486,7 @@ FROM            tbl_saleDataMast LEFT OUTER JOIN
             End Try
             Try
                 ' FindStringExact returns -1 when no entry matches, which clears the selection.
-                cbshipstate.SelectedIndex = cbshipstate.FindStringExact(DataReader.Item("[State]"))
+                cbshipstate.SelectedIndex = cbshipstate.FindStringExact(DataReader.Item("State"))
             Catch ex As Exception
                 cbshipstate.SelectedIndex = -1
 

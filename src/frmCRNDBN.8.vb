@@ -248,11 +248,11 @@ Partial Public Class frmCRNDBN
             Dim substr As Object
             Dim str As Integer
             ' Worked example: res "irn":"123","ack":5 with tosearch irn keeps irn":"123" up to the
-            ' first comma. Stripping the key, colons and quotes then gives 123. A missing key, or
-            ' no comma after it, throws, and the function returns Nothing.
+            ' first comma, or to the end for the last key. Stripping the key, colons and quotes
+            ' then gives 123. A missing key throws, and the function returns Nothing.
             substr = res.Substring(res.IndexOf(tosearch))
             str = substr.IndexOf(tosearch)
-            Dim raw = substr.Substring(str, substr.IndexOf(","))
+            Dim raw = substr.Substring(str, If(substr.IndexOf(",") < 0, substr.Length, substr.IndexOf(",")))
             sr = raw
             ' Every occurrence of the trimmed key is removed, including any that appear inside the
             ' value itself.

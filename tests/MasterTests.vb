@@ -1,5 +1,3 @@
-Imports System.Collections.Specialized
-Imports System.Configuration
 Imports System.Data.SqlClient
 Imports System.Reflection
 
@@ -12,12 +10,6 @@ Public Class MasterTests
 
     Public Sub New()
         UseProgramDatabase()
-        ' The GSTIN look-ups read GstSearchUrl through ConfigurationManager: give this process the
-        ' program's settings.
-        Dim cfg = ConfigurationManager.OpenExeConfiguration(GetType(General).Assembly.Location)
-        Dim s = ConfigurationManager.AppSettings
-        GetType(NameObjectCollectionBase).GetProperty("IsReadOnly", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(s, False)
-        For Each k In cfg.AppSettings.Settings.AllKeys : s(k) = cfg.AppSettings.Settings(k).Value : Next
         General.username = "admin" : General.userrole = "admin" : General.isactiveuser = "yes"
     End Sub
 

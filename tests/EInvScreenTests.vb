@@ -1,0 +1,112 @@
+Imports System.Configuration
+Imports System.Data.SqlClient
+Imports System.Drawing
+Imports System.Reflection
+
+''' <summary>
+''' The e-invoice screens against the SQL Server and gateway stand-ins: a credit note gets its IRN
+''' on save and is printed, and "RePrint / Generate EInv" shows an e-invoice with its QR and prints it.
+''' </summary>
+Public Class EInvScreenTests
+    Private ReadOnly u As String = Guid.NewGuid().ToString("N").Substring(0, 6)
+
+    Public Sub New()
+        UseProgramDatabase()
+        Dim cfg = ConfigurationManager.OpenExeConfiguration(GetType(General).Assembly.Location).AppSettings.Settings
+        General.usernmlsc = cfg("usernmlsc").Value : General.PWdLsc = cfg("PWdLsc").Value
+        General.username = "admin" : General.userrole = "admin" : General.isactiveuser = "yes"
+        IO.Directory.CreateDirectory(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Resources"))
+        If CInt(Sql("select count(*) from tblEInvMast")) = 0 Then
+            Sql("insert into tblEInvMast (Username,OurStateNm,OurGStNo,OurLegalNm,OurAdd1,OurAdd2,OurLoc,OurPinCd,OurStCd,OurPh,OurEmail) values ('admin','UK','05AABCD1234E1Z5','DALROVEL MINERALS PRIVATE LIMITED','Mineral House','Haridwar Road','Dehradun','248001','05','9412000000','accounts@dalrovel.in')")
+        End If
+    End Sub
+
+    Private Shared Function Sql(text As String, ParamArray args() As Object) As Object
+        Using conn As New SqlConnection(connstr), cmd As New SqlCommand(text, conn)
+            For i = 0 To args.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, args(i))
+            Next
+            conn.Open()
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>Answers Yes to the save question and closes every other box; returns the texts.</summary>
+    Private Shared Function AnswerSave(act As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    If f.GetType().Name = "MessageBoxForm" Then
+                        Dim text = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                        texts.Add(text)
+                        Dim yes = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                        If text = "Sure to Save Sale ?" Then yes.PerformClick() Else f.Close()
+                    End If
+                Next
+            End Sub
+        t.Start()
+        Try
+            act()
+        Finally
+            t.Dispose()
+        End Try
+        Return texts
+    End Function
+
+    Private Shared Sub Pick(f As Form, name As String, value As Object)
+        CType(f.Controls.Find(name, True)(0), ComboBox).SelectedValue = value
+    End Sub
+
+    <Fact>
+    Public Sub CreditNoteGetsItsIrnOnSaveAndIsPrinted()
+        Sql("insert into tblsupdet2 (Username,supfrm,prnm,AddLn1,AddLn2,city,bstate,pincd,mobno,emailoff,GSTCd,GSTStCd,GSTStatus,CrLt,opbal,closingbal) values ('admin',@p0,'ROORKEE BUILDERS PRIVATE LIMITED','Shiv Complex','Delhi Road','ROORKEE','Uttarakhand','247667','9876543210','buy@roorkee.in','05AAACR5055K1Z7',5,'Within',10000000,0,0)", "Note buyer " & u)
+        Dim buyer = Sql("select max(sno) from tblsupdet2")
+        Sql("insert into tblmat2 (matnm,rt,HSNCd,MinId) values (@p0,450,'2517',9002)", "Grit " & u)
+        Dim mat = Sql("select max(sno) from tblmat2")
+        Sql("insert into tblTaxMast (TaxNm,TaxRt) values (@p0,5)", "GST " & u)
+        Dim tax = Sql("select max(sno) from tblTaxMast")
+        Sql("insert into tblmatloctn (locnnm,stateTyp) values (@p0,'Within')", "Site " & u)
+        Dim boxes As List(Of String)
+        Using f As New frmCRNDBN
+            f.Show()
+            Pick(f, "cmbBuyer", buyer) : Pick(f, "cmbMatrl", mat) : Pick(f, "cmbTax", tax) : Pick(f, "cmbloctn", "Site " & u)
+            CType(f.Controls.Find("rbcrn", True)(0), RadioButton).Checked = True
+            Type(f, "txtwt", "2") : Type(f, "txtemptwt", "12.5") : Type(f, "txtvehno", "UK07CA1234") : Type(f, "txtcrdrrem", "Rate difference")
+            boxes = AnswerSave(Sub() Click(f, "btnSave"))
+        End Using
+        ' No error box between the save and its message: the IRN call and the print went through.
+        Assert.Equal({"Sure to Save Sale ?", "Sale Saved Successfully", "Do you want to Print Invoice?", "Do you want to Print Wt Slip?"}, boxes)
+        Dim sno = Sql("select max(SnoSale) from tbl_saleDataMast where BuyNo=@p0 and invtyp='CRN'", buyer)
+        Assert.Equal(945D, CDec(Sql("select InvAmtaftroff from tbl_saleDataMast where SnoSale=@p0", sno)))
+        Assert.Equal(64, CStr(Sql("select irnnostr from tbl_saleDataMast where SnoSale=@p0 and einvgen='yes' and acknostr is not null", sno)).Length)
+    End Sub
+
+    <Fact>
+    Public Sub RePrintShowsTheEInvoiceWithItsQrAndPrintsIt()
+        Sql("insert into tbl_saleDataMast (Username,EntryBy,invtyp,PrNm,supfrm,GSTCd,PartyGstCd,AddLn1,city,bstate,pincd,ENTRYDt,saleunit,SaleWt,MatRt,Taxrt,sgstrt,cgstrt,igstrt,einvgen,acknostr,irnnostr,AckDtchar) " &
+            "values ('admin','admin','INV','ROORKEE BUILDERS PRIVATE LIMITED',@p0,'05AAACR5055K1Z7','05AAACR5055K1Z7','Shiv Complex','ROORKEE','Uttarakhand','247667',@p1,'MT',10,450,5,2.5,2.5,0,'yes','112400000000001',@p2,'2026-01-15 10:00:00')", "Reprint buyer " & u, Today, u.PadRight(64, "0"c))
+        Dim sno = CInt(Sql("select max(SnoSale) from tbl_saleDataMast"))
+        Using bmp As New Bitmap(40, 40), ms As New IO.MemoryStream()
+            bmp.Save(ms, Imaging.ImageFormat.Png)
+            Sql("update tbl_einvDet set strqrc=@p0 where snoinv=@p1", ms.ToArray(), sno)
+        End Using
+        Using f As New Form1
+            f.Show()
+            CType(f.Controls.Find("DateTimePicker1", True)(0), DateTimePicker).Value = Today
+            Click(f, "Button7")
+            Pick(f, "cbirn", sno)
+            Assert.Empty(AnswerMessageBoxes(Sub() Click(f, "Button5")))
+            Assert.NotNull(CType(f.Controls.Find("PictureBox1", True)(0), PictureBox).Image)
+            Dim viewer = f.Controls.Find("CrystalReportViewer1", True)(0)
+            Dim shown As EInvP = viewer.GetType().GetProperty("ReportSource").GetValue(viewer)
+            Assert.NotNull(viewer.Controls.OfType(Of PictureBox)().Single().Image)
+            ' The shown report is this invoice: its IRN is on the page.
+            Dim pdf = IO.Path.GetTempFileName()
+            shown.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, pdf)
+            Assert.Contains(u.PadRight(64, "0"c), IO.File.ReadAllText(pdf)) : IO.File.Delete(pdf)
+            Assert.Empty(AnswerMessageBoxes(Sub() Click(f, "Button6")))
+        End Using
+    End Sub
+End Class
