@@ -23,7 +23,6 @@ Partial Public Class EnterSale
         cmdsql.Parameters.Add(New System.Data.SqlClient.SqlParameter("@username", General.username))
         conn2.Open()
         DataReader = cmdsql.ExecuteReader
-        DataReader = cmdsql.ExecuteReader
         ' An aggregate without GROUP BY always returns one row, so Read succeeds even when this
         ' buyer has no sales for the user.
         If DataReader.Read Then

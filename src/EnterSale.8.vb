@@ -673,10 +673,8 @@ Partial Public Class EnterSale
 
                     If Not imagePath01 = "" Then
                         Try
-                            ' LoadAsync reports errors after the load starts through
-                            ' LoadCompleted, not through this Catch. These boxes supply the
-                            ' pre-weighment images for the payload.
-                            saleInSavedImageBox1.LoadAsync(imagePath01)
+                            ' These boxes supply the pre-weighment images for the payload.
+                            saleInSavedImageBox1.Load(imagePath01)
                         Catch ex As Exception
                             saleInSavedImageBox1.Image = Nothing
                         End Try
@@ -692,7 +690,7 @@ Partial Public Class EnterSale
 
                     If Not imagePath02 = "" Then
                         Try
-                            saleInSavedImageBox2.LoadAsync(imagePath02)
+                            saleInSavedImageBox2.Load(imagePath02)
                         Catch ex As Exception
                             saleInSavedImageBox2.Image = Nothing
                         End Try
