@@ -278,19 +278,15 @@ Partial Public Class EnterSale
                     Try
                         Dim idnew As Integer = getsaleid()
                         Dim irnno As String = generate_IRN_QR()
-                        If irnno.Split("%"c)(2) = "" Then
-                            MsgBox("E-Invoice not generated: " & irnno.Split("%"c)(3))
-                        Else
-                            Dim crp As New EInvP
-                            Dim ds39 As New DataSet1
-                            ds39.EnforceConstraints = False
-                            Dim da3 As New SqlDataAdapter("Select * from vw_prQrCodeEinvDet where snoinv=@snoinv", conn2)
-                            da3.SelectCommand.Parameters.AddWithValue("@snoinv", idnew)
-                            da3.Fill(ds39, "vw_prQrCodeEinvDet")
-                            da3.Dispose()
-                            crp.SetDataSource(ds39)
-                            crp.PrintToPrinter(3, True, 0, 0)
-                        End If
+                        Dim crp As New EInvP
+                        Dim ds39 As New DataSet1
+                        ds39.EnforceConstraints = False
+                        Dim da3 As New SqlDataAdapter("Select * from vw_prQrCodeEinvDet where snoinv=@snoinv", conn2)
+                        da3.SelectCommand.Parameters.AddWithValue("@snoinv", idnew)
+                        da3.Fill(ds39, "vw_prQrCodeEinvDet")
+                        da3.Dispose()
+                        crp.SetDataSource(ds39)
+                        crp.PrintToPrinter(3, True, 0, 0)
                     Catch ex As Exception
                         MsgBox(ex.Message)
                     End Try

@@ -312,8 +312,8 @@ Partial Public Class EnterSale
         End Try
 
         If userrole = "admin" Then
-            btnMod.Visible = False
-            Button3.Visible = False
+            btnMod.Visible = True
+            Button3.Visible = True
         Else
             btnMod.Visible = False
             Button3.Visible = False

@@ -319,7 +319,7 @@ Partial Public Class EnterSale
         '
         'Button3
         '
-        Me.Button3.Enabled = False
+        Me.Button3.Enabled = True
         Me.Button3.Location = New System.Drawing.Point(852, 388)
         Me.Button3.Name = "Button3"
         Me.Button3.Size = New System.Drawing.Size(47, 40)

@@ -156,6 +156,7 @@ Public Class FrmGStMasters
                 command2.ExecuteNonQuery()
 
                 tx.Commit()
+                loadcompany()
                 MsgBox("Saved Successfully")
             Catch ex As Exception
                 ' tx stays Nothing when Open or BeginTransaction failed, so there is nothing to

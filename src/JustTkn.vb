@@ -197,11 +197,9 @@ Public Class JustTkn
         Dim da4 As New SqlDataAdapter(cmd)
         da4.Fill(dt1)
         Dim c1 As Integer = dt1.Rows.Count
-        If c1 > 0 Then
-            cbtkn.DataSource = dt1
-            cbtkn.DisplayMember = "tokendet"
-            cbtkn.ValueMember = "id"
-        End If
+        cbtkn.DataSource = dt1
+        cbtkn.DisplayMember = "tokendet"
+        cbtkn.ValueMember = "id"
         If conn.State = ConnectionState.Open Then
             conn.Close()
         End If

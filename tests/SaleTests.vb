@@ -116,6 +116,31 @@ Public Class SaleTests
     End Sub
 
     <Fact>
+    Public Sub SaleOutToAGstBuyerGetsItsIrnOnSave()
+        Dim cfg = System.Configuration.ConfigurationManager.OpenExeConfiguration(GetType(General).Assembly.Location).AppSettings.Settings
+        General.usernmlsc = cfg("usernmlsc").Value : General.PWdLsc = cfg("PWdLsc").Value
+        If CInt(Sql("select count(*) from tblEInvMast where Username='admin'")) = 0 Then
+            Sql("insert into tblEInvMast (Username,OurStateNm,OurGStNo,OurLegalNm,OurAdd1,OurAdd2,OurLoc,OurPinCd,OurStCd,OurPh,OurEmail) values ('admin','UK','05AABCD1234E1Z5','DALROVEL MINERALS PRIVATE LIMITED','Mineral House','Haridwar Road','Dehradun','248001','05','9412000000','accounts@dalrovel.in')")
+        End If
+        Sql("update tblsupdet2 set GSTCd='05AAACR5055K1Z7',GSTStatus='Within',AddLn1='Shiv Complex',AddLn2='Delhi Road',city='ROORKEE',pincd='247667' where sno=@p0", buyerId)
+        Directory.CreateDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Resources"))
+        Dim sno = NewToken("GST" & u)
+        SetScaleWeight(38500)
+        Using f As New EnterSale
+            f.Show()
+            Assert.True(WaitFor(Function() f.txtkwt2.Text = "385" AndAlso f.enterSaleCameraBox1.Image IsNot Nothing AndAlso f.enterSaleCameraBox2.Image IsNot Nothing, 30))
+            f.cbtkn.SelectedValue = sno
+            f.Button6.PerformClick()
+            f.Button7.PerformClick()
+            Pick(f.cmbMatrl, "Stone " & u) : Pick(f.cmbTax, "GST5 " & u) : Pick(f.cmbloctn, "Loc " & u)
+            f.tbrt.Text = "450"
+            Assert.Contains("Sale Saved Successfully", Answer(Sub() f.btnSave.PerformClick(), Function(t) If(t.StartsWith("Do you want"), DialogResult.No, DialogResult.Yes)))
+            f.Close()
+        End Using
+        Assert.Matches("^[0-9a-f]{64}$", CStr(Sql("select irnnostr from tbl_saleDataMast where InSno=@p0 and einvgen='yes' and acknostr<>''", sno)))
+    End Sub
+
+    <Fact>
     Public Sub ReprintLastPrintsTheWeightSlipOfTheBuyersLastSale()
         ' A sale of another user first, so that sale numbers and invoice numbers differ.
         Sql("insert into tbl_saleDataMast (Username,invtyp,BuyNo) values ('other','INV',0)")
