@@ -35,7 +35,7 @@ Public Class CameraTests
         Using f As New CpPlusCameraSettingsForm
             f.Show()
             FillDialog(f, "127.0.0.1")
-            Dim boxes = AnswerMessageBoxes(Sub() Click(f, "btnSave"))
+            Dim boxes = Answer(Sub() Click(f, "btnSave"))
             Assert.Equal({"Camera settings saved."}, boxes)
             Assert.Equal(DialogResult.OK, f.DialogResult)
         End Using
@@ -48,7 +48,7 @@ Public Class CameraTests
         Using f As New CpPlusCameraSettingsForm
             f.Show()
             FillDialog(f, "127.0.0.9")
-            Dim boxes = AnswerMessageBoxes(Sub() Click(f, "btnSave"))
+            Dim boxes = Answer(Sub() Click(f, "btnSave"))
             Assert.Equal({"User Not Active"}, boxes)
             Assert.NotEqual(DialogResult.OK, f.DialogResult)
         End Using
@@ -75,14 +75,4 @@ Public Class CameraTests
             Assert.NotEqual(frame1, frame2)
         End Using
     End Sub
-
-    Private Shared Function WaitFor(condition As Func(Of Boolean), seconds As Integer) As Boolean
-        Dim deadline = DateTime.Now.AddSeconds(seconds)
-        While DateTime.Now < deadline
-            Application.DoEvents()
-            If condition() Then Return True
-            Threading.Thread.Sleep(50)
-        End While
-        Return False
-    End Function
 End Class

@@ -1,6 +1,4 @@
-Imports System.Data.SqlClient
 Imports System.IO
-Imports System.Reflection
 Imports System.Threading
 
 ''' <summary>
@@ -26,14 +24,6 @@ Public Class CashReportTests
         Directory.CreateDirectory("D:")
     End Sub
 
-    Private Shared Function Sql(text As String, ParamArray args() As Object) As Object
-        Using c As New SqlConnection(General.connstr), cmd As New SqlCommand(text, c)
-            For i = 0 To args.Length - 1 : cmd.Parameters.AddWithValue("@p" & i, args(i)) : Next
-            c.Open()
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
-
     Private Function NewBuyer(name As String) As Integer
         Sql("insert into tblsupdet2 (Username,supfrm,prnm,opbal,closingbal) values ('admin',@p0,@p0,0,0)", name & " " & u)
         Return CInt(Sql("select max(sno) from tblsupdet2"))
@@ -48,34 +38,6 @@ Public Class CashReportTests
         If irn Then Sql("update tbl_saleDataMast set einvgen='yes',acknostr='1120' + cast(SnoSale as varchar(10)),irnnostr='irn' + cast(SnoSale as varchar(10)) where SnoSale=@p0", sno)
         If cancelled Then Sql("update tbl_saleDataMast set salestatus='cancelled' where SnoSale=@p0", sno)
         Return sno
-    End Function
-
-    ''' <summary>Runs act while a timer answers every message box with reply (a box without that
-    ''' button is closed) and a folder dialog with folder; returns the boxes' texts.</summary>
-    Private Shared Function Answer(reply As String, act As Action, Optional folder As String = Nothing) As List(Of String)
-        Dim texts As New List(Of String)
-        Dim t As New Windows.Forms.Timer With {.Interval = 100}
-        AddHandler t.Tick,
-            Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                    If f.GetType().Name = "MessageBoxForm" Then
-                        texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                        Dim b = f.Controls.OfType(Of Button).FirstOrDefault(Function(x) x.Text.Replace("&", "") = reply)
-                        If b IsNot Nothing Then b.PerformClick() Else f.Close()
-                    ElseIf f.GetType().Name = "DialogForm" AndAlso folder IsNot Nothing Then
-                        Dim dlg = CType(f.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), FolderBrowserDialog)
-                        dlg.SelectedPath = folder
-                        f.DialogResult = DialogResult.OK
-                    End If
-                Next
-            End Sub
-        t.Start()
-        Try
-            act()
-        Finally
-            t.Dispose()
-        End Try
-        Return texts
     End Function
 
     Private Shared Function C(Of T As Control)(f As Form, name As String) As T
@@ -107,12 +69,12 @@ Public Class CashReportTests
             f.Show()
             C(Of ComboBox)(f, "cmbBuyer").SelectedValue = a
             C(Of DateTimePicker)(f, "dtp1").Value = d
-            Assert.Equal({"Enter Amount"}, Answer("Yes", Sub() Click(f, "btnSave")))
+            Assert.Equal({"Enter Amount"}, Answer(Sub() Click(f, "btnSave")))
             Type(f, "txtamt", "1000")
-            Assert.Equal({"Sure to Save Receiving ?", "Receiving Saved Successfully"}, Answer("Yes", Sub() Click(f, "btnSave")))
+            Assert.Equal({"Sure to Save Receiving ?", "Receiving Saved Successfully"}, Answer(Sub() Click(f, "btnSave")))
             C(Of RadioButton)(f, "rbpay").Checked = True
             Type(f, "txtamt", "300")
-            Assert.Equal("Payment Saved Successfully", Answer("Yes", Sub() Click(f, "btnSave")).Last())
+            Assert.Equal("Payment Saved Successfully", Answer(Sub() Click(f, "btnSave")).Last())
             Assert.Equal(2, C(Of DataGridView)(f, "dg1").Rows.Count)
             Assert.Equal(-700D, CDec(Sql("select closingbal from tblsupdet2 where sno=@p0", a)))
             Assert.Equal("Cr Rs/- 700", f.Controls.Find("lblclbal", True)(0).Text)
@@ -130,18 +92,18 @@ Public Class CashReportTests
             g.CurrentCell = g.Rows(0).Cells(0) : f.shoinvdet()
             Assert.Equal("1000", C(Of TextBox)(f, "txtamt").Text.Split("."c)(0))
             Type(f, "txtamt", "1500")
-            Assert.Equal("Receiving Modified Successfully", Answer("Yes", Sub() Click(f, "Button1")).Last())
+            Assert.Equal("Receiving Modified Successfully", Answer(Sub() Click(f, "Button1")).Last())
             Assert.Equal(-1500D, CDec(Sql("select closingbal from tblsupdet2 where sno=@p0", a)))
             g.CurrentCell = g.Rows(0).Cells(0) : f.shoinvdet()
             C(Of CheckBox)(f, "chkLedg").Checked = True
             C(Of ComboBox)(f, "cmbledg2").SelectedValue = b
-            Answer("Yes", Sub() Click(f, "Button1"))
+            Answer(Sub() Click(f, "Button1"))
             Assert.Equal(0, g.Rows.Count)
             Assert.Equal(0D, CDec(Sql("select closingbal from tblsupdet2 where sno=@p0", a)))
             Assert.Equal(-1500D, CDec(Sql("select closingbal from tblsupdet2 where sno=@p0", b)))
             C(Of ComboBox)(f, "cmbBuyer").SelectedValue = b
             g.CurrentCell = g.Rows(0).Cells(0) : f.shoinvdet()
-            Assert.Equal("Receiving Removed Successfully", Answer("Yes", Sub() Click(f, "Button2")).Last())
+            Assert.Equal("Receiving Removed Successfully", Answer(Sub() Click(f, "Button2")).Last())
             Assert.Equal(0, CInt(Sql("select count(*) from tblbanktranssale where LedgNo=@p0", b)))
             Assert.Equal(0D, CDec(Sql("select closingbal from tblsupdet2 where sno=@p0", b)))
         End Using
@@ -155,18 +117,18 @@ Public Class CashReportTests
         Using f As New CashRecRep
             f.Show()
             SetRange(f)
-            Answer("No", Sub() Click(f, "Button1"))
+            Answer(Sub() Click(f, "Button1"), Function(t) DialogResult.No)
             Assert.Equal(3, Shown(f).Count)     ' two entries and the totals
             C(Of ComboBox)(f, "cmbBuyer").SelectedValue = b
-            Answer("No", Sub() Click(f, "Button3"))
+            Answer(Sub() Click(f, "Button3"), Function(t) DialogResult.No)
             Assert.Equal("Rep B " & u, Shown(f)(0)(1))
             Assert.Equal(2, Shown(f).Count)
-            Dim xml = WrittenFile(Answer("Yes", Sub() Click(f, "Button1")).Last())
+            Dim xml = WrittenFile(Answer(Sub() Click(f, "Button1")).Last())
             Dim ds As New DataSet : ds.ReadXml(xml) : File.Delete(xml)
             Assert.Equal(2, ds.Tables(0).Rows.Count)
             ' Printed once: with no printer (CI) the page files stay open, so a second print of the
             ' same report in this process could not recreate them.
-            Answer("Yes", Sub() Click(f, "Button2"))
+            Answer(Sub() Click(f, "Button2"))
         End Using
     End Sub
 
@@ -183,7 +145,7 @@ Public Class CashReportTests
             Dim rows = Shown(f)
             Assert.Equal({"Opening Balance", "Sale", "Receipt", "Total"}, rows.Select(Function(r) If(r(0) = "Total", r(0), r(1))).ToArray())
             Assert.StartsWith("650", rows(3)(6))
-            Answer("Yes", Sub() Click(f, "Button2"))
+            Answer(Sub() Click(f, "Button2"))
             Click(f, "cmdCloBal")
             Dim mine = Shown(f).Single(Function(r) r(0) = "Stmt A " & u)
             Assert.StartsWith("650", mine(4))
@@ -218,13 +180,13 @@ Public Class CashReportTests
         Using f As New VwSalesCan
             f.Show()
             SetRange(f)
-            Answer("No", Sub() Click(f, "Button1"))
+            Answer(Sub() Click(f, "Button1"), Function(t) DialogResult.No)
             Assert.Equal("cancelled", Shown(f)(0)(7))
             Assert.Equal(2, Shown(f).Count)
             C(Of ComboBox)(f, "ComboBox1").SelectedIndex = 1
-            Answer("No", Sub() Click(f, "Button1"))
+            Answer(Sub() Click(f, "Button1"), Function(t) DialogResult.No)
             Assert.Equal(3, Shown(f).Count)
-            Dim xml = WrittenFile(Answer("Yes", Sub() Click(f, "Button1")).Last())
+            Dim xml = WrittenFile(Answer(Sub() Click(f, "Button1")).Last())
             Dim ds As New DataSet : ds.ReadXml(xml) : File.Delete(xml)
             Assert.Equal(2, ds.Tables(0).Rows.Count)
         End Using
@@ -254,7 +216,7 @@ Public Class CashReportTests
             Click(f, "Button7")
             C(Of ComboBox)(f, "cbparty").SelectedValue = a
             Click(f, "Button1")
-            Assert.Equal({"Done"}, Answer("OK", Sub() Click(f, "Button8"), folder))
+            Assert.Equal({"Done"}, Answer(Sub() Click(f, "Button8"), Function(t) DialogResult.OK, folder))
         End Using
         Dim pdfs = Directory.GetFiles(folder, "EINV_*.pdf", SearchOption.AllDirectories)
         Assert.Equal(2, pdfs.Length)

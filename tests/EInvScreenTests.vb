@@ -1,7 +1,4 @@
-Imports System.Configuration
-Imports System.Data.SqlClient
 Imports System.Drawing
-Imports System.Reflection
 
 ''' <summary>
 ''' The e-invoice screens against the SQL Server and gateway stand-ins: a credit note gets its IRN
@@ -11,49 +8,12 @@ Public Class EInvScreenTests
     Private ReadOnly u As String = Guid.NewGuid().ToString("N").Substring(0, 6)
 
     Public Sub New()
-        UseProgramDatabase()
-        Dim cfg = ConfigurationManager.OpenExeConfiguration(GetType(General).Assembly.Location).AppSettings.Settings
-        General.usernmlsc = cfg("usernmlsc").Value : General.PWdLsc = cfg("PWdLsc").Value
+        UseProgramDatabase() : UseGateway()
         General.username = "admin" : General.userrole = "admin" : General.isactiveuser = "yes"
-        IO.Directory.CreateDirectory(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Resources"))
         If CInt(Sql("select count(*) from tblEInvMast")) = 0 Then
             Sql("insert into tblEInvMast (Username,OurStateNm,OurGStNo,OurLegalNm,OurAdd1,OurAdd2,OurLoc,OurPinCd,OurStCd,OurPh,OurEmail) values ('admin','UK','05AABCD1234E1Z5','DALROVEL MINERALS PRIVATE LIMITED','Mineral House','Haridwar Road','Dehradun','248001','05','9412000000','accounts@dalrovel.in')")
         End If
     End Sub
-
-    Private Shared Function Sql(text As String, ParamArray args() As Object) As Object
-        Using conn As New SqlConnection(connstr), cmd As New SqlCommand(text, conn)
-            For i = 0 To args.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, args(i))
-            Next
-            conn.Open()
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
-
-    ''' <summary>Answers Yes to the save question and closes every other box; returns the texts.</summary>
-    Private Shared Function AnswerSave(act As Action) As List(Of String)
-        Dim texts As New List(Of String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick,
-            Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                    If f.GetType().Name = "MessageBoxForm" Then
-                        Dim text = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                        texts.Add(text)
-                        Dim yes = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
-                        If text = "Sure to Save Sale ?" Then yes.PerformClick() Else f.Close()
-                    End If
-                Next
-            End Sub
-        t.Start()
-        Try
-            act()
-        Finally
-            t.Dispose()
-        End Try
-        Return texts
-    End Function
 
     Private Shared Sub Pick(f As Form, name As String, value As Object)
         CType(f.Controls.Find(name, True)(0), ComboBox).SelectedValue = value
@@ -74,7 +34,7 @@ Public Class EInvScreenTests
             Pick(f, "cmbBuyer", buyer) : Pick(f, "cmbMatrl", mat) : Pick(f, "cmbTax", tax) : Pick(f, "cmbloctn", "Site " & u)
             CType(f.Controls.Find("rbcrn", True)(0), RadioButton).Checked = True
             Type(f, "txtwt", "2") : Type(f, "txtemptwt", "12.5") : Type(f, "txtvehno", "UK07CA1234") : Type(f, "txtcrdrrem", "Rate difference")
-            boxes = AnswerSave(Sub() Click(f, "btnSave"))
+            boxes = Answer(Sub() Click(f, "btnSave"), Function(t) If(t = "Sure to Save Sale ?", DialogResult.Yes, DialogResult.None))
         End Using
         ' No error box between the save and its message: the IRN call and the print went through.
         Assert.Equal({"Sure to Save Sale ?", "Sale Saved Successfully", "Do you want to Print Invoice?", "Do you want to Print Wt Slip?"}, boxes)
@@ -97,7 +57,7 @@ Public Class EInvScreenTests
             CType(f.Controls.Find("DateTimePicker1", True)(0), DateTimePicker).Value = Today
             Click(f, "Button7")
             Pick(f, "cbirn", sno)
-            Assert.Empty(AnswerMessageBoxes(Sub() Click(f, "Button5")))
+            Assert.Empty(Answer(Sub() Click(f, "Button5")))
             Assert.NotNull(CType(f.Controls.Find("PictureBox1", True)(0), PictureBox).Image)
             Dim viewer = f.Controls.Find("CrystalReportViewer1", True)(0)
             Dim shown As EInvP = viewer.GetType().GetProperty("ReportSource").GetValue(viewer)
@@ -106,7 +66,7 @@ Public Class EInvScreenTests
             Dim pdf = IO.Path.GetTempFileName()
             shown.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, pdf)
             Assert.Contains(u.PadRight(64, "0"c), IO.File.ReadAllText(pdf)) : IO.File.Delete(pdf)
-            Assert.Empty(AnswerMessageBoxes(Sub() Click(f, "Button6")))
+            Assert.Empty(Answer(Sub() Click(f, "Button6")))
         End Using
     End Sub
 End Class

@@ -1,6 +1,4 @@
-Imports System.Configuration
 Imports System.Data.SqlClient
-Imports System.Reflection
 Imports System.Security.Cryptography
 Imports System.Text
 
@@ -11,22 +9,9 @@ Imports System.Text
 ''' </summary>
 Public Class EInvoiceTests
     Public Sub New()
-        UseProgramDatabase()
-        Dim cfg = ConfigurationManager.OpenExeConfiguration(GetType(General).Assembly.Location).AppSettings.Settings
-        General.usernmlsc = cfg("usernmlsc").Value : General.PWdLsc = cfg("PWdLsc").Value
+        UseProgramDatabase() : UseGateway()
         General.username = "admin" : General.userrole = "admin" : General.isactiveuser = "yes"
-        IO.Directory.CreateDirectory(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Resources"))
     End Sub
-
-    Private Shared Function Sql(text As String, ParamArray args() As Object) As Object
-        Using conn As New SqlConnection(connstr), cmd As New SqlCommand(text, conn)
-            For i = 0 To args.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, args(i))
-            Next
-            conn.Open()
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
 
     ''' <summary>A pending sale of 25.04 t at 450 with 2.5 % CGST + 2.5 % SGST to a Roorkee buyer.</summary>
     Private Shared Function AddPendingSale() As Integer
@@ -41,29 +26,6 @@ Public Class EInvoiceTests
         Return CInt(Sql("select max(SnoSale) from tbl_saleDataMast"))
     End Function
 
-    ''' <summary>Runs act while a timer answers Yes to a box that asks, and closes the others.</summary>
-    Private Shared Function AnswerYes(act As Action) As List(Of String)
-        Dim texts As New List(Of String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick,
-            Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                    If f.GetType().Name = "MessageBoxForm" Then
-                        texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                        Dim yes = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
-                        If yes IsNot Nothing Then yes.PerformClick() Else f.Close()
-                    End If
-                Next
-            End Sub
-        t.Start()
-        Try
-            act()
-        Finally
-            t.Dispose()
-        End Try
-        Return texts
-    End Function
-
     <Fact>
     Public Sub GenerateIrnStoresTheIrnAckAndQrOfAPendingSale()
         Dim sno As Integer = AddPendingSale()
@@ -72,7 +34,7 @@ Public Class EInvoiceTests
             f.Show()
             Click(f, "Button3")
             CType(f.Controls.Find("cbtkn", True)(0), ComboBox).SelectedValue = sno
-            boxes = AnswerYes(Sub() Click(f, "Button1"))
+            boxes = Answer(Sub() Click(f, "Button1"))
         End Using
         Dim seller As String = CStr(Sql("select OurGStNo from tblEInvMast where Id=(select min(Id) from tblEInvMast)"))
         Dim fy As String = If(Today.Month >= 4, Today.Year & "-" & ((Today.Year + 1) Mod 100).ToString("00"), (Today.Year - 1) & "-" & (Today.Year Mod 100).ToString("00"))
@@ -109,7 +71,7 @@ Public Class EInvoiceTests
         Using f As New BuyerMaster
             f.Show()
             Type(f, "txtgstcd", "05AAACR5055K1Z7")
-            Dim boxes = AnswerMessageBoxes(Sub() Click(f, "Button3"))
+            Dim boxes = Answer(Sub() Click(f, "Button3"))
             Assert.Empty(boxes)
             Assert.Equal("ROORKEE BUILDERS", f.Controls.Find("txtName", True)(0).Text)
             Assert.Equal("ROORKEE BUILDERS PRIVATE LIMITED", f.Controls.Find("txtPrintNm", True)(0).Text)
@@ -123,7 +85,7 @@ Public Class EInvoiceTests
         Using f As New BuyerMaster
             f.Show()
             Type(f, "txtgstcd", "05ZZZZZ9999Z1Z9")
-            Assert.Equal({"InValid GST Number"}, AnswerMessageBoxes(Sub() Click(f, "Button3")))
+            Assert.Equal({"InValid GST Number"}, Answer(Sub() Click(f, "Button3")))
             Assert.Equal("", f.Controls.Find("txtName", True)(0).Text)
         End Using
     End Sub

@@ -14,7 +14,7 @@ Public Class LoginTests
             f.Show()
             f.txtuname.Text = "admin"
             f.txtpwd.Text = "admin123"
-            Assert.Empty(AnswerMessageBoxes(Sub() f.Button1.PerformClick()))
+            Assert.Empty(Answer(Sub() f.Button1.PerformClick()))
             Assert.Equal(DialogResult.OK, f.DialogResult)
         End Using
         Assert.Equal("admin", General.username)
@@ -28,7 +28,7 @@ Public Class LoginTests
             f.Show()
             f.txtuname.Text = "admin"
             f.txtpwd.Text = "wrong"
-            Assert.Equal({"Wrong User Name or Password"}, AnswerMessageBoxes(Sub() f.Button1.PerformClick()))
+            Assert.Equal({"Wrong User Name or Password"}, Answer(Sub() f.Button1.PerformClick()))
             Assert.True(f.Visible)
             Assert.Equal("", f.txtpwd.Text)
         End Using

@@ -1,6 +1,3 @@
-Imports System.Data.SqlClient
-Imports System.Reflection
-
 ''' <summary>
 ''' The master screens and Change Password, through their own buttons, against the SQL Server
 ''' stand-in. Every row a test makes has a name of its own.
@@ -12,35 +9,6 @@ Public Class MasterTests
         UseProgramDatabase()
         General.username = "admin" : General.userrole = "admin" : General.isactiveuser = "yes"
     End Sub
-
-    Private Shared Function Sql(text As String, ParamArray args() As Object) As Object
-        Using c As New SqlConnection(General.connstr), cmd As New SqlCommand(text, c)
-            For i = 0 To args.Length - 1 : cmd.Parameters.AddWithValue("@p" & i, args(i)) : Next
-            c.Open()
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
-
-    ''' <summary>Runs act, answering every message box with Yes (an OK box just closes).</summary>
-    Private Shared Function AnswerYes(act As Action) As String()
-        Dim texts As New List(Of String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.GetType().Name = "MessageBoxForm" Then
-                                       texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                                       f.DialogResult = DialogResult.Yes
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            act()
-        Finally
-            t.Dispose()
-        End Try
-        Return texts.ToArray()
-    End Function
 
     Private Shared Sub SelectRow(g As DataGridView, col As Integer, value As String)
         g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(col).Value) = value).Cells(0)
@@ -55,11 +23,11 @@ Public Class MasterTests
     Public Sub BuyerIsAddedToTheUsersListOnlyWithAName()
         Using f As New BuyerMaster
             f.Show()
-            Assert.Equal({"Buyer Name is Must"}, AnswerYes(Sub() f.btnSave.PerformClick()))
+            Assert.Equal({"Buyer Name is Must"}, Answer(Sub() f.btnSave.PerformClick()))
             f.txtName.Text = "Buyer " & u
             f.txtgstcd.Text = "05AAACR5055K1Z7"
             f.cmbState.SelectedIndex = f.cmbState.FindStringExact("Uttarakhand")
-            Assert.Equal({"Created Successfully"}, AnswerYes(Sub() f.btnSave.PerformClick()))
+            Assert.Equal({"Created Successfully"}, Answer(Sub() f.btnSave.PerformClick()))
             Assert.Equal("Buyer " & u, f.DataGridView1.Rows(0).Cells(1).Value)
         End Using
         Assert.Equal("Within", Sql("select GSTStatus from tblsupdet2 where supfrm=@p0 and username='admin'", "Buyer " & u))
@@ -73,7 +41,7 @@ Public Class MasterTests
             SelectRow(f.DataGridView1, 1, name)
             f.shodet()
             f.txtCity.Text = "Roorkee"
-            Assert.Equal({"Modified Successfully"}, AnswerYes(Sub() f.cmdmod.PerformClick()))
+            Assert.Equal({"Modified Successfully"}, Answer(Sub() f.cmdmod.PerformClick()))
         End Using
         Assert.Equal(5000.0, CDbl(Sql("select crlt from tblsupdet2 where supfrm=@p0", name)))
         Assert.Equal("ROORKEE", Sql("select city from tblsupdet2 where supfrm=@p0", name))
@@ -89,13 +57,13 @@ Public Class MasterTests
             f.shodet()
             f.cmbloctn.SelectedIndex = f.cmbloctn.FindStringExact("Site " & u)
             f.txtshipgstcd.Text = "09AAGCS4567H1Z2"
-            Assert.Equal({"Select SHip State"}, AnswerYes(Sub() f.Button1.PerformClick()))
+            Assert.Equal({"Select SHip State"}, Answer(Sub() f.Button1.PerformClick()))
             f.cbshipstate.SelectedIndex = f.cbshipstate.FindStringExact("Uttarakhand")
             f.txtshippincd.Text = "248001"
-            Assert.Equal({"Shipping Details Saved Successfully"}, AnswerYes(Sub() f.Button1.PerformClick()))
+            Assert.Equal({"Shipping Details Saved Successfully"}, Answer(Sub() f.Button1.PerformClick()))
             f.cbshipstate.SelectedIndex = f.cbshipstate.FindStringExact("Uttar Pradesh")
             f.txtshippincd.Text = "247001"
-            Assert.Equal({"Shipping Details Modified Successfully"}, AnswerYes(Sub() f.Button2.PerformClick()))
+            Assert.Equal({"Shipping Details Modified Successfully"}, Answer(Sub() f.Button2.PerformClick()))
         End Using
         Assert.Equal("247001", Sql("select ShipPinCd from tblshipsupdet where destntn=@p0", "Site " & u))
         Assert.Equal(9, CInt(Sql("select ShipStCd from tblshipsupdet where destntn=@p0", "Site " & u)))
@@ -109,11 +77,11 @@ Public Class MasterTests
             f.Show()
             f.txtgstcd.Text = gstin
             f.cmbState.SelectedIndex = -1
-            AnswerYes(Sub() f.Button3.PerformClick())
+            Answer(Sub() f.Button3.PerformClick())
             Assert.Equal("T " & u, f.txtName.Text)
             Assert.Equal("Uttarakhand", f.cmbState.Text)
             f.txtshipgstcd.Text = gstin
-            AnswerYes(Sub() f.Button4.PerformClick())
+            Answer(Sub() f.Button4.PerformClick())
             Assert.Equal("248001", f.txtshippincd.Text)
             Assert.Equal("Uttarakhand", f.cbshipstate.Text)
         End Using
@@ -125,10 +93,10 @@ Public Class MasterTests
         Using f As New MaterialMaster
             f.Show()
             Assert.Contains(f.DataGridView1.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(2).Value) = "Grit " & u)
-            Assert.Equal({"Location Name is Must"}, AnswerYes(Sub() f.cmdloctn.PerformClick()))
+            Assert.Equal({"Location Name is Must"}, Answer(Sub() f.cmdloctn.PerformClick()))
             f.txtloctn.Text = "Site " & u
             f.rbIntra.Checked = True
-            Assert.Equal({"Created Successfully"}, AnswerYes(Sub() f.cmdloctn.PerformClick()))
+            Assert.Equal({"Created Successfully"}, Answer(Sub() f.cmdloctn.PerformClick()))
             Assert.Contains(f.dgloctn.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(0).Value) = "Site " & u)
         End Using
         Assert.Equal("Within", Sql("select stateTyp from tblmatloctn where locnnm=@p0", "Site " & u))
@@ -141,7 +109,7 @@ Public Class MasterTests
             f.Show()
             SelectRow(f.dgloctn, 0, "Site " & u)
             f.rbIntra.Checked = True
-            Assert.Equal({"Modified Successfully"}, AnswerYes(Sub() f.Button1.PerformClick()))
+            Assert.Equal({"Modified Successfully"}, Answer(Sub() f.Button1.PerformClick()))
         End Using
         Assert.Equal("Within", Sql("select stateTyp from tblmatloctn where locnnm=@p0", "Site " & u))
     End Sub
@@ -166,11 +134,11 @@ Public Class MasterTests
             f.txtemailId.Text = "a@b.in" : f.txtphno.Text = "99" : f.txtGstStCd.Text = "05" : f.txtloctn.Text = "Dehradun"
             f.txtPinCd.Text = "248001" : f.txtadd2.Text = "A2" : f.txtAdd1.Text = "A1" : f.txtLegNm.Text = "Co " & u
             f.txtGstNo.Text = "05AABCD1234E1Z"
-            Assert.Equal({"Are you sure to Save?", "Enter Valid GST No"}, AnswerYes(Sub() f.Button4.PerformClick()))
+            Assert.Equal({"Are you sure to Save?", "Enter Valid GST No"}, Answer(Sub() f.Button4.PerformClick()))
             f.txtGstNo.Text = "05AABCD1234E1Z5"
-            Assert.Equal({"Are you sure to Save?", "Saved Successfully"}, AnswerYes(Sub() f.Button4.PerformClick()))
+            Assert.Equal({"Are you sure to Save?", "Saved Successfully"}, Answer(Sub() f.Button4.PerformClick()))
             f.txtphno.Text = "88"
-            Assert.Equal({"Are you sure to Save?", "Saved Successfully"}, AnswerYes(Sub() f.Button4.PerformClick()))
+            Assert.Equal({"Are you sure to Save?", "Saved Successfully"}, Answer(Sub() f.Button4.PerformClick()))
         End Using
         Assert.Equal(1, CInt(Sql("select count(*) from tblEInvMast where username=@p0", "gst" & u)))
         Assert.Equal("88", Sql("select OurPh from tblEInvMast where username=@p0", "gst" & u))
@@ -183,9 +151,9 @@ Public Class MasterTests
         Using f As New frmCreateUser
             f.Show()
             f.txtpwd1.Text = "new1" : f.txtpwd2.Text = "new2"
-            Assert.Equal({"Check Password"}, AnswerYes(Sub() f.Button1.PerformClick()))
+            Assert.Equal({"Check Password"}, Answer(Sub() f.Button1.PerformClick()))
             f.txtpwd2.Text = "new1"
-            Assert.Equal({"Sure to Change Password?", "Password Changed Successfully"}, AnswerYes(Sub() f.Button1.PerformClick()))
+            Assert.Equal({"Sure to Change Password?", "Password Changed Successfully"}, Answer(Sub() f.Button1.PerformClick()))
         End Using
         Assert.False(General.checklogin("pw" & u, "old1"))
         Assert.True(General.checklogin("pw" & u, "new1"))
@@ -199,8 +167,8 @@ Public Class MasterTests
             f.txtemailId.Text = "a@b.in" : f.txtphno.Text = "99" : f.txtGstStCd.Text = "05" : f.txtloctn.Text = "Dehradun"
             f.txtPinCd.Text = "248001" : f.txtadd2.Text = "A2" : f.txtAdd1.Text = "A1" : f.txtLegNm.Text = "Co " & u
             f.txtGstNo.Text = "05AABCD1234E1Z5"
-            Assert.Equal({"Saved Successfully"}, AnswerYes(Sub() f.Button4.PerformClick()))
-            Assert.Equal({"Cannot Enter"}, AnswerYes(Sub() f.Button4.PerformClick()))
+            Assert.Equal({"Saved Successfully"}, Answer(Sub() f.Button4.PerformClick()))
+            Assert.Equal({"Cannot Enter"}, Answer(Sub() f.Button4.PerformClick()))
         End Using
         Assert.Equal("Co " & u, Sql("select OurLegalNm from tblEInvMast where username=@p0", "co" & u))
     End Sub

@@ -31,10 +31,10 @@ Public Class MenuTests
                        (m.RePrintReGenerateInvToolStripMenuItem, GetType(Form1)), (m.BulkRePrintToolStripMenuItem, GetType(FrmMaster))}
         For Each o In openers
             For i = 1 To 2
-                AnswerMessageBoxes(Sub() o.Item1.PerformClick())
+                Answer(Sub() o.Item1.PerformClick())
                 Dim child = m.MdiChildren.Single(Function(c) c.GetType() Is o.Item2)
                 Assert.False(o.Item1.Enabled)
-                AnswerMessageBoxes(Sub() child.Close())
+                Answer(Sub() child.Close())
                 Assert.True(o.Item1.Enabled, o.Item2.Name)
             Next
         Next

@@ -117,13 +117,11 @@ Public Class SaleTests
 
     <Fact>
     Public Sub SaleOutToAGstBuyerGetsItsIrnOnSave()
-        Dim cfg = System.Configuration.ConfigurationManager.OpenExeConfiguration(GetType(General).Assembly.Location).AppSettings.Settings
-        General.usernmlsc = cfg("usernmlsc").Value : General.PWdLsc = cfg("PWdLsc").Value
+        UseGateway()
         If CInt(Sql("select count(*) from tblEInvMast where Username='admin'")) = 0 Then
             Sql("insert into tblEInvMast (Username,OurStateNm,OurGStNo,OurLegalNm,OurAdd1,OurAdd2,OurLoc,OurPinCd,OurStCd,OurPh,OurEmail) values ('admin','UK','05AABCD1234E1Z5','DALROVEL MINERALS PRIVATE LIMITED','Mineral House','Haridwar Road','Dehradun','248001','05','9412000000','accounts@dalrovel.in')")
         End If
         Sql("update tblsupdet2 set GSTCd='05AAACR5055K1Z7',GSTStatus='Within',AddLn1='Shiv Complex',AddLn2='Delhi Road',city='ROORKEE',pincd='247667' where sno=@p0", buyerId)
-        Directory.CreateDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Resources"))
         Dim sno = NewToken("GST" & u)
         SetScaleWeight(38500)
         Using f As New EnterSale
