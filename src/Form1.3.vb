@@ -189,7 +189,7 @@ Partial Public Class Form1
                 txtshiptradenm.Text = ""
             End Try
             Try
-                cbshipstate.SelectedIndex = cbshipstate.FindStringExact(reader3("shipstate"))
+                cbshipstate.SelectedIndex = cbshipstate.FindStringExact(reader3("shipstatenm"))
             Catch ex As Exception
                 cbshipstate.SelectedIndex = -1
             End Try

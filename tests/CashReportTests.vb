@@ -15,11 +15,6 @@ Public Class CashReportTests
     Public Sub New()
         UseProgramDatabase()
         General.username = "admin" : General.userrole = "admin" : General.isactiveuser = "yes"
-        ' The screens read their .rdlc files beside Application.ExecutablePath: the test host's folder.
-        Dim exeDir = Path.GetDirectoryName(Application.ExecutablePath)
-        For Each f In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.rdlc")
-            File.Copy(f, Path.Combine(exeDir, Path.GetFileName(f)), True)
-        Next
         ' The XML exports write to D:\ (under Mono: a folder "D:" in the working directory).
         Directory.CreateDirectory("D:")
     End Sub

@@ -2,7 +2,8 @@ Imports System.Drawing
 
 ''' <summary>
 ''' The e-invoice screens against the SQL Server and gateway stand-ins: a credit note gets its IRN
-''' on save and is printed, and "RePrint / Generate EInv" shows an e-invoice with its QR and prints it.
+''' on save and is printed, "RePrint / Generate EInv" loads a pending sale's details, and shows an
+''' e-invoice with its QR and prints it.
 ''' </summary>
 Public Class EInvScreenTests
     Private ReadOnly u As String = Guid.NewGuid().ToString("N").Substring(0, 6)
@@ -41,6 +42,18 @@ Public Class EInvScreenTests
         Dim sno = Sql("select max(SnoSale) from tbl_saleDataMast where BuyNo=@p0 and invtyp='CRN'", buyer)
         Assert.Equal(945D, CDec(Sql("select InvAmtaftroff from tbl_saleDataMast where SnoSale=@p0", sno)))
         Assert.Equal(64, CStr(Sql("select irnnostr from tbl_saleDataMast where SnoSale=@p0 and einvgen='yes' and acknostr is not null", sno)).Length)
+    End Sub
+
+    <Fact>
+    Public Sub LoadDetailsShowsTheShipToStateOfAPendingSale()
+        Sql("insert into tbl_saleDataMast (Username,EntryBy,invtyp,PrNm,supfrm,GSTCd,PartyGstCd,ENTRYDt,saleunit,SaleWt,MatRt,Taxrt,sgstrt,cgstrt,igstrt,shipstatenm) " &
+            "values ('admin','admin','INV','ROORKEE BUILDERS PRIVATE LIMITED',@p0,'05AAACR5055K1Z7','05AAACR5055K1Z7',@p1,'MT',10,450,5,2.5,2.5,0,'Uttar Pradesh')", "Pending buyer " & u, Today)
+        Using f As New Form1
+            f.Show()
+            CType(f.Controls.Find("cbtkn", True)(0), ComboBox).SelectedValue = Sql("select max(SnoSale) from tbl_saleDataMast")
+            Assert.Empty(Answer(Sub() Click(f, "Button12")))
+            Assert.Equal("Uttar Pradesh", f.Controls.Find("cbshipstate", True)(0).Text)
+        End Using
     End Sub
 
     <Fact>

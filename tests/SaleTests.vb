@@ -154,6 +154,22 @@ Public Class SaleTests
     End Sub
 
     <Fact>
+    Public Sub SaleBillsShowTheBuyersStateCode()
+        Sql("update tblsupdet2 set GSTCd='05AAACR5055K1Z7' where sno=@p0", buyerId)
+        General.invidnew = NewSale(NewToken("SB" & u), "SB" & u)
+        Using f As New EnterSale, viewer As New Microsoft.Reporting.WinForms.ReportViewer
+            Dim data = CType(f.GetType().GetMethod("GetSalesData", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing), Data.DataSet)
+            For Each bill In {"salebill", "wounitsalebill"}
+                viewer.LocalReport.ReportPath = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), bill & ".rdlc")
+                viewer.LocalReport.DataSources.Clear()
+                viewer.LocalReport.DataSources.Add(New Microsoft.Reporting.WinForms.ReportDataSource("dssalebill", data.Tables(0)))
+                viewer.RefreshReport()
+                Assert.Contains(viewer.Controls(0).Controls.OfType(Of Label), Function(l) l.Text.EndsWith("State Code: 05"))
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ShowDetailsFindsASaleByInvoiceNumberWithItsSaleInPictures()
         Dim picture = Path.Combine(Path.GetTempPath(), "salein-" & u & ".jpeg")
         Using b As New Bitmap(37, 23) : b.Save(picture, Imaging.ImageFormat.Jpeg) : End Using

@@ -8,8 +8,8 @@ Imports System.Reflection
 
 ''' <summary>
 ''' What the tests share: the program's connection string (from its own EInvoicing.exe.config,
-''' which points at the SQL Server stand-in), the answering of message boxes, and the stand-ins'
-''' settings.
+''' which points at the SQL Server stand-in) with the report files beside the test host, the
+''' answering of message boxes, and the stand-ins' settings.
 ''' </summary>
 Public Module TestSupport
     Public ReadOnly ScaleDevice As String = If(Environment.GetEnvironmentVariable("SCALE_DEVICE"), "/dev/ttyS10")
@@ -17,6 +17,11 @@ Public Module TestSupport
     Public Sub UseProgramDatabase()
         Dim cfg = ConfigurationManager.OpenExeConfiguration(GetType(General).Assembly.Location)
         General.connstr = cfg.AppSettings.Settings("connstr").Value
+        ' The screens read their .rdlc files beside Application.ExecutablePath: the test host's folder.
+        Dim exeDir = Path.GetDirectoryName(Application.ExecutablePath)
+        For Each f In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.rdlc")
+            File.Copy(f, Path.Combine(exeDir, Path.GetFileName(f)), True)
+        Next
     End Sub
 
     ''' <summary>

@@ -226,7 +226,7 @@ Namespace Global.Microsoft.Reporting.WinForms
 
     ''' <summary>Evaluates the expressions of a plain report: literals, "=..." with string literals,
     ''' numbers, Fields!X.Value, &amp;, Globals!PageNumber/TotalPages/ExecutionTime and the aggregates
-    ''' Sum, First, Last, Count, Max, Min, plus Format(value, "fmt").</summary>
+    ''' Sum, First, Last, Count, Max, Min, plus Format(value, "fmt") and Left(text, n).</summary>
     Friend Class ExpressionEvaluator
         Private ReadOnly data As DataRows
         Private ReadOnly row As Integer
@@ -352,6 +352,12 @@ Namespace Global.Microsoft.Reporting.WinForms
                     Dim f = Show(Concat(), Nothing)
                     Expect(")"c)
                     Return Show(v, f)
+                Case "left"
+                    Dim v = Show(Concat(), Nothing)
+                    Expect(","c)
+                    Dim n = CInt(Convert.ToDecimal(Concat(), CultureInfo.InvariantCulture))
+                    Expect(")"c)
+                    Return If(v.Length > n, v.Substring(0, n), v)
                 Case "sum", "first", "last", "count", "max", "min"
                     ' The argument is read once per row of the data set; a scope argument is ignored.
                     Dim values As New List(Of Object)
