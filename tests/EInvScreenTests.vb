@@ -48,9 +48,12 @@ Public Class EInvScreenTests
     Public Sub LoadDetailsShowsTheShipToStateOfAPendingSale()
         Sql("insert into tbl_saleDataMast (Username,EntryBy,invtyp,PrNm,supfrm,GSTCd,PartyGstCd,ENTRYDt,saleunit,SaleWt,MatRt,Taxrt,sgstrt,cgstrt,igstrt,shipstatenm) " &
             "values ('admin','admin','INV','ROORKEE BUILDERS PRIVATE LIMITED',@p0,'05AAACR5055K1Z7','05AAACR5055K1Z7',@p1,'MT',10,450,5,2.5,2.5,0,'Uttar Pradesh')", "Pending buyer " & u, Today)
+        ' Load Details finds the sale by its number alone: one that no other user's or note's sale has.
+        Dim sno = Sql("select max(SnoSale) from tbl_saleDataMast")
+        Sql("update tbl_saleDataMast set invidnew=1000000+SnoSale where SnoSale=@p0", sno)
         Using f As New Form1
             f.Show()
-            CType(f.Controls.Find("cbtkn", True)(0), ComboBox).SelectedValue = Sql("select max(SnoSale) from tbl_saleDataMast")
+            CType(f.Controls.Find("cbtkn", True)(0), ComboBox).SelectedValue = sno
             Assert.Empty(Answer(Sub() Click(f, "Button12")))
             Assert.Equal("Uttar Pradesh", f.Controls.Find("cbshipstate", True)(0).Text)
         End Using
