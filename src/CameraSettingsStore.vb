@@ -115,9 +115,8 @@ Public Module CameraSettingsStore
             Using connection As New SqlConnection(CStr(connstr))
                 connection.Open()
                 EnsureErawannaSettingsTable(connection)
-                ' Unlike the camera read, this one filters by both machine name and user.
-                Using command As New SqlCommand("SELECT TOP 1 WeighbridgeName, WeighbridgeCode, ErawannaUrl, ErawannaUser, ErawannaPassword, IsActive FROM dbo.tbl_WeighbridgeErawannaSettings WHERE MachineName = @MachineName and  username=@Username", connection)
-                    command.Parameters.AddWithValue("@Username", If(username, ""))
+                ' Like the camera read, this one filters by machine name only.
+                Using command As New SqlCommand("SELECT TOP 1 WeighbridgeName, WeighbridgeCode, ErawannaUrl, ErawannaUser, ErawannaPassword, IsActive FROM dbo.tbl_WeighbridgeErawannaSettings WHERE MachineName = @MachineName", connection)
                     command.Parameters.AddWithValue("@MachineName", CurrentMachineName)
                     Using reader As SqlDataReader = command.ExecuteReader()
                         If reader.Read() Then
