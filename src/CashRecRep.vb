@@ -4,6 +4,7 @@ Imports System.Drawing.Imaging
 Imports System.Drawing.Printing
 Imports System.IO
 Imports System.Text
+Imports System.Globalization
 
 ''' <summary>
 ''' Report screen for bank and cash entries: shows them in the viewer, prints them as EMF pages, or
@@ -124,12 +125,12 @@ Public Class CashRecRep
         myCommand.Parameters.Add(New SqlParameter("@OurLegalNm", "" & OurLegalNmPr))
         myCommand.Parameters.Add(New SqlParameter("@OurGstNo", "" & ourgstnopr))
         myCommand.Parameters.Add(New SqlParameter("@PinCd", "" & ourpincdpr))
-        ' The pickers' values are sent as dd/MMM/yy text, which drops the time of day; SQL Server
-        ' converts the text when comparing it with TrDt.
-        myCommand.Parameters.Add(New SqlParameter("@frmdt", dtp1.Value.ToString("dd/MMM/yy")))
-        myCommand.Parameters.Add(New SqlParameter("@todt", dtp2.Value.ToString("dd/MMM/yy")))
-        myCommand.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy")))
-        myCommand.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy")))
+        ' The pickers' values are sent as dd/MMM/yy text with English month names, which drops the
+        ' time of day; SQL Server converts the text when comparing it with TrDt.
+        myCommand.Parameters.Add(New SqlParameter("@frmdt", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        myCommand.Parameters.Add(New SqlParameter("@todt", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        myCommand.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        myCommand.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
 
         Dim da As New SqlDataAdapter(myCommand)
 
@@ -243,11 +244,8 @@ Public Class CashRecRep
    fileNameExtension As String, enc As Encoding,
    mimeType As String, willSeek As Boolean) As Stream
 
-        ' ".." plus "\..\..\..\..\" climbs five levels above the current working directory;
-        ' FileMode.Create overwrites a page file left by an earlier run.
-        Dim outStream As Stream = New FileStream(".." + "\..\..\..\..\" +
-        name + "." +
-        fileNameExtension, FileMode.Create)
+        ' One in-memory stream per rendered page.
+        Dim outStream As Stream = New MemoryStream()
 
         m_streams.Add(outStream)
         Return outStream
@@ -283,6 +281,7 @@ Public Class CashRecRep
         ' PageBounds is the whole sheet, so the EMF page, which already has its 0.2in margins, is
         ' stretched to the full paper size.
         ev.Graphics.DrawImage(pageImage, ev.PageBounds)
+        pageImage.Dispose()
         m_currentPageIndex += 1
         ' Example: with 3 page streams, the third call moves the index to 3, and 3 < 3 is False,
         ' so printing stops after page three.
@@ -302,19 +301,21 @@ Public Class CashRecRep
 
         ' IsValid is False when no installed printer matches the name, and the method returns
         ' without printing.
-        If Not printDoc.PrinterSettings.IsValid Then
-            Dim msg As String = String.Format(
-            "Can't find printer ""{0}"".", printerName)
-            Console.WriteLine(msg)
-            Return
-        End If
+        Try
+            If Not printDoc.PrinterSettings.IsValid Then
+                Dim msg As String = String.Format(
+                "Can't find printer ""{0}"".", printerName)
+                Console.WriteLine(msg)
+                Return
+            End If
 
-        AddHandler printDoc.PrintPage, New PrintPageEventHandler(AddressOf PrintPage)
-        printDoc.Print()
-
-        For Each pageStream As Stream In m_streams
-            pageStream.Close()
-        Next
+            AddHandler printDoc.PrintPage, New PrintPageEventHandler(AddressOf PrintPage)
+            printDoc.Print()
+        Finally
+            For Each pageStream As Stream In m_streams
+                pageStream.Close()
+            Next
+        End Try
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
@@ -364,7 +365,7 @@ Public Class CashRecRep
         myCommand.Parameters.Add(New SqlParameter("@PinCd", "" & ourpincdpr))
         myCommand.Parameters.Add(New SqlParameter("@frmdt", dtp1.Value.ToString("dd/MMM/yy")))
         myCommand.Parameters.Add(New SqlParameter("@todt", dtp2.Value.ToString("dd/MMM/yy")))
-        myCommand.Parameters.Add(New SqlParameter("@LedgNo", cmbBuyer.SelectedValue))
+        myCommand.Parameters.Add(New SqlParameter("@LedgNo", If(cmbBuyer.SelectedValue, DBNull.Value)))
         myCommand.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy")))
         myCommand.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy")))
 
@@ -411,13 +412,21 @@ Public Class CashRecRep
         filepath = "D:\" & Now().ToString("ddMMMyyHHmmss") & "XML.xml"
 
         ' Each row is written as a SalesData element under the DataSet's root element.
-        DS.WriteXml(filepath)
+        Dim written As Boolean = True
+        Try
+            DS.WriteXml(filepath)
+        Catch ex As Exception
+            written = False
+            MsgBox(ex.Message)
+        End Try
         da.Dispose()
         myCommand.Dispose()
         If conn.State = ConnectionState.Open Then
             conn.Close()
         End If
-        MsgBox("Entry Written  to File:-" & filepath)
+        If written Then
+            MsgBox("Entry Written  to File:-" & filepath)
+        End If
     End Sub
     Sub exporttoxml2()
 
@@ -440,7 +449,7 @@ Public Class CashRecRep
         myCommand.Parameters.Add(New SqlParameter("@PinCd", "" & ourpincdpr))
         myCommand.Parameters.Add(New SqlParameter("@frmdt", dtp1.Value.ToString("dd/MMM/yy")))
         myCommand.Parameters.Add(New SqlParameter("@todt", dtp2.Value.ToString("dd/MMM/yy")))
-        myCommand.Parameters.Add(New SqlParameter("@LedgNo", cmbBuyer.SelectedValue))
+        myCommand.Parameters.Add(New SqlParameter("@LedgNo", If(cmbBuyer.SelectedValue, DBNull.Value)))
         myCommand.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy")))
         myCommand.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy")))
 
@@ -451,13 +460,21 @@ Public Class CashRecRep
         Dim filepath As String
         filepath = "D:\" & Now().ToString("ddMMMyyHHmmss") & "XML.xml"
 
-        DS.WriteXml(filepath)
+        Dim written As Boolean = True
+        Try
+            DS.WriteXml(filepath)
+        Catch ex As Exception
+            written = False
+            MsgBox(ex.Message)
+        End Try
         da.Dispose()
         myCommand.Dispose()
         If conn.State = ConnectionState.Open Then
             conn.Close()
         End If
-        MsgBox("Entry Written  to File:-" & filepath)
+        If written Then
+            MsgBox("Entry Written  to File:-" & filepath)
+        End If
     End Sub
     Private Sub DATAGRIDVIEW_TO_EXCEL(DGV As DataGridView)
         Try
@@ -484,7 +501,7 @@ Public Class CashRecRep
             Dim ds As New DataSet()
             ds.Tables.Add(DT)
             Dim filepath As String
-            filepath = "D:\'" & Now() & "'+XML.xml"
+            filepath = "D:\" & Now().ToString("ddMMMyyHHmmss") & "XML.xml"
 
             DT.WriteXml(filepath) ''now write as xml doc
         Catch ex As Exception
