@@ -366,7 +366,7 @@ Public Class CpPlusCameraPanel
                 Using frame As New Mat()
                     ' The flag is checked once per frame, so a worker blocked inside Grab or Read
                     ' only notices a stop when that call returns.
-                    While Not stopRequested
+                    While Not stopRequested AndAlso IsActiveWorker(cameraNumber)
                         Try
                             Dim grabbed = 1
                             ' Grab up to two queued frames and discard them, so the Read below
@@ -381,7 +381,7 @@ Public Class CpPlusCameraPanel
                         Catch
                         End Try
 
-                        If cameraCapture.Read(frame) AndAlso Not frame.Empty() Then
+                        If cameraCapture.Read(frame) AndAlso Not frame.Empty() AndAlso IsActiveWorker(cameraNumber) Then
                             Dim frameBitmap = BitmapConverter.ToBitmap(frame)
                             ' Each consumer gets its own bitmap because StoreLatestFrame and
                             ' ShowFrame both dispose the image they replace. Sharing one bitmap
@@ -406,6 +406,11 @@ Public Class CpPlusCameraPanel
             UpdateStatus("Camera " & CStr(cameraNumber) & ": " & ex.Message)
         End Try
     End Sub
+
+    Private Function IsActiveWorker(cameraNumber As Integer) As Boolean
+        Dim current = If(cameraNumber = 1, Volatile.Read(cameraThread1), Volatile.Read(cameraThread2))
+        Return current Is Thread.CurrentThread
+    End Function
 
     Private Function BuildRtspUrl(channel As Integer) As String
         ' Port defaults to 554 and channel to 1 when not positive, and subtype to 0 when negative.
@@ -514,8 +519,8 @@ Public Class CpPlusCameraPanel
         Dim snapshot As Image = Nothing
 
         SyncLock latestFrameLock
-            If cameraIndex = 2 AndAlso latestCamera2Frame IsNot Nothing Then
-                snapshot = DirectCast(latestCamera2Frame.Clone(), Image)
+            If cameraIndex = 2 Then
+                If latestCamera2Frame IsNot Nothing Then snapshot = DirectCast(latestCamera2Frame.Clone(), Image)
             ElseIf latestCamera1Frame IsNot Nothing Then
                 snapshot = DirectCast(latestCamera1Frame.Clone(), Image)
             End If
