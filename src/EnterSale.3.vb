@@ -209,11 +209,12 @@ Partial Public Class EnterSale
                     General.OurStCd = ""
                 End Try
             End If
+        Catch ex As Exception
+        Finally
             ' Closing the connection also closes the reader still held in dr.
             If conn2.State = ConnectionState.Open Then
                 conn2.Close()
             End If
-        Catch ex As Exception
         End Try
     End Sub
 
