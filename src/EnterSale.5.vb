@@ -109,11 +109,11 @@ Partial Public Class EnterSale
             Dim imageResults As String() = SaveEnterSaleOutImagesToPositron()
             OutImgPath1 = If(imageResults.Length > 0, imageResults(0), "")
             OutImgPath2 = If(imageResults.Length > 1, imageResults(1), "")
-            ' CDbl has no zero fallback like Val. The gross weight label and the weight box must
-            ' hold plain numbers, or this throws with no handler around it.
+            ' Val reads the leading number of the gross weight label and the weight box, and
+            ' gives 0 for blank text.
             txtempwt1 = Microsoft.VisualBasic.Val(txtemptwt.Text)
-            grosswt1 = CDbl(lblgrosswt.Text)
-            txtgrosswt = CDbl(txtwt.Text)
+            grosswt1 = Microsoft.VisualBasic.Val(lblgrosswt.Text)
+            txtgrosswt = Microsoft.VisualBasic.Val(txtwt.Text)
 
             Try
                 LoadWeighbridgeSettings()
@@ -375,7 +375,7 @@ Partial Public Class EnterSale
 
             Catch ex As Exception
                 ' Undoes the insert and the tared update together.
-                dbTransaction.Rollback()
+                If dbTransaction.Connection IsNot Nothing Then dbTransaction.Rollback()
                 If conn.State = ConnectionState.Open Then
                     conn.Close()
                 End If
@@ -431,8 +431,8 @@ Partial Public Class EnterSale
         End Try
         Exit Function
 hh:
-        If conn.State = ConnectionState.Open Then
-            conn.Close()
+        If conn2.State = ConnectionState.Open Then
+            conn2.Close()
         End If
 
     End Function
@@ -542,7 +542,7 @@ hh:
 
         End Try
         Try
-            lblamt.Text = Val(txtwt.Text) * 0.01 * tbTaxRt.Text * Val(tbrt.Text)
+            lblamt.Text = Val(txtwt.Text) * 0.01 * Val(tbTaxRt.Text) * Val(tbrt.Text)
 
             lblamt.Text = Val(txtwt.Text) * Val(tbrt.Text) * 0.01 * Val(tbTaxRt.Text) + (Val(txtwt.Text) * Val(tbrt.Text))
             ' Math.Round rounds an exact .5 to the even whole number, so 1574.5 becomes 1574 and
