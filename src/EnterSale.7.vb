@@ -47,7 +47,18 @@ Partial Public Class EnterSale
 
 
         Catch ex As Exception
-
+            If conn2.State = ConnectionState.Open Then conn2.Close()
+            cmbBuyer.SelectedIndex = -1
+            txtshipcity.Text = ""
+            cmbMatrl.SelectedIndex = -1
+            tbrt.Text = ""
+            cmbTax.SelectedIndex = -1
+            tbTaxRt.Text = ""
+            txtemptwt.Text = ""
+            txtwt.Text = ""
+            txtInvNo.Text = ""
+            txtvehno.Text = ""
+            MsgBox(ex.Message)
         End Try
         If conn2.State = ConnectionState.Open Then conn2.Close()
 
