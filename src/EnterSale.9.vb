@@ -25,9 +25,18 @@ Partial Public Class EnterSale
         End Try
     End Function
 
+    ' A reading cut short at the end of a tick's data (a sign and digits with nothing after them
+    ' yet); it is put in front of the next tick's data.
+    Private scalePendingText As String = ""
+
     Private Sub tmrread_Tick(sender As Object, e As EventArgs) Handles tmrread.Tick
         Dim dataIn As String = ReceiveSerialData()
         If String.IsNullOrEmpty(dataIn) Then Return
+
+        dataIn = scalePendingText & dataIn
+        scalePendingText = Regex.Match(dataIn, "[+-]?\d*\z").Value
+        dataIn = dataIn.Substring(0, dataIn.Length - scalePendingText.Length)
+        If dataIn = "" Then Return
 
         textbox2.Text &= dataIn & " "
         'd// remove the "k" unit characters
