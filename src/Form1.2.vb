@@ -46,10 +46,10 @@ Partial Public Class Form1
         title = "MsgBox Demonstration" ' Define title.
         ' Display message.
         response = MsgBox(msg, style, title)
-        ' Only Cancel stops here; every other response carries on to validation and saving.
+        ' No and Cancel stop here; Yes carries on to validation and saving.
         If response = vbYes Then ' User chose Yes.
 
-        ElseIf response = vbCancel Then ' User chose Cancel.
+        ElseIf response = vbCancel Or response = vbNo Then ' User chose No or Cancel.
             Exit Sub
         End If
 
@@ -160,6 +160,7 @@ Partial Public Class Form1
             dgitems.AutoResizeColumns(
                 DataGridViewAutoSizeColumnsMode.AllCellsExceptHeader)
         Catch ex As SqlException
+            MsgBox(ex.Message)
         End Try
     End Sub
     Sub bindComboStates()
@@ -253,8 +254,11 @@ Partial Public Class Form1
 
             End If
 
+        Catch ex As SqlException
+            txtackno.Text = ""
+            txtirnno.Text = ""
+            MsgBox(ex.Message)
         Catch ex As Exception
-
         End Try
 
         If conn2.State = ConnectionState.Open Then conn2.Close()
@@ -268,10 +272,11 @@ Partial Public Class Form1
             cmd2.Parameters.AddWithValue("@invno", Val(Me.cbirn.SelectedValue))
             conn2.Open()
             dr = cmd2.ExecuteReader
+            PictureBox1.Image = Nothing
             If dr.Read Then
                 Try
-                    ' A NULL or non-binary QR column fails the cast, leaving the previously shown
-                    ' QR image in place.
+                    ' A NULL or non-binary QR column fails the cast, leaving the picture box
+                    ' empty.
                     Dim qrCodeData As Byte() = DirectCast(dr(0), Byte())
                     ' The stream is not disposed because Image.FromStream needs it open for as
                     ' long as the image is in use.
