@@ -82,9 +82,9 @@ Partial Public Class Form1
                 txtsupCity.Text = getResultStr(decrytdata, "bno")
                 txtbuyPincd.Text = getResultStr(decrytdata, "pncd")
 
-                ' Takes the 2nd and 3rd characters (zero-based start 1, length 2); for "ABCD..."
-                ' this yields "BC".
-                txtGstStCd.Text = txtgstcd.Text.Substring(1, 2)
+                ' Takes the first two characters (zero-based start 0, length 2); for "ABCD..."
+                ' this yields "AB".
+                txtGstStCd.Text = txtgstcd.Text.Substring(0, 2)
                 Dim add1 As Object = getResultStr(decrytdata, "addr")
 
                 If conn2.State = ConnectionState.Open Then conn2.Close()
@@ -339,7 +339,7 @@ Partial Public Class Form1
             Dim query As String = ""
             ' Only invoices with no irnnostr value are changed. Zero matching rows is not an
             ' error, and the success message is still shown.
-            query = "update tbl_saledatamast set shipstatenm=@ShipStNm,shipgstno=@shipgstno, ShipLegalNm=@ShipLegalNm ,ShipTradeNm=@ShipTradeNm,ShippAdd1=@ShippAdd1 ,Shipcity=@Shipcity ,shippincd=@shippincd ,ShipStCd=@ShipStCd  where  invidnew=@tokenno  and irnnostr is null "
+            query = "update tbl_saledatamast set shipstatenm=@ShipStNm,shipgstno=@shipgstno, ShipLegalNm=@ShipLegalNm ,ShipTradeNm=@ShipTradeNm,ShippAdd1=@ShippAdd1 ,ShippAdd2=@ShippAdd2 ,Shipcity=@Shipcity ,shippincd=@shippincd ,ShipStCd=@ShipStCd  where  invidnew=@tokenno  and irnnostr is null "
             Dim cmd As New SqlCommand(query, conn2)
 
             cmd.Parameters.AddWithValue("@ShipStNm", Trim(cbshipstate.Text))
