@@ -55,12 +55,9 @@ Partial Public Class Form1
 
 
 
-            cmd.Transaction = tn
-            cmd.ExecuteNonQuery()
-
             Dim str2 As String = ""
-            ' Runs after the sale update in the same transaction, so the subquery reads the SupFrm
-            ' value just written to tbl_saledatamast for this invoice.
+            ' Runs before the sale update in the same transaction, so the subquery reads the SupFrm
+            ' value stored in tbl_saledatamast for this invoice before it is changed.
             str2 = "update  tblsupdet2 set emailoff=@emailoff,GSTStatus=@GSTStatus,  GSTCd=@GSTCd,GSTStCd=@GSTStCd, SupFrm=@SupFrm,prnm=@prnm,addln1=@addln1,addln2=@addln2,city=@city,pincd=@pincd,mobno=@mobno,bstate=@bstate where   [supfrm]=(select supfrm from tbl_saledatamast where invidnew=@invidnew)"
 
             Dim cmd2 As New SqlCommand(str2, conn2)
@@ -92,6 +89,9 @@ Partial Public Class Form1
             cmd2.Parameters.AddWithValue("@LedgLegalNm", Trim(txtPrintNm.Text))
             cmd2.Transaction = tn
             cmd2.ExecuteNonQuery()
+
+            cmd.Transaction = tn
+            cmd.ExecuteNonQuery()
 
             tn.Commit()
             If conn2.State = ConnectionState.Open Then conn2.Close()
@@ -130,8 +130,9 @@ Partial Public Class Form1
         Else
             cbirn.SelectedIndex = -1
             cbirn.Enabled = False
-            ' With no rows the method returns here, before the IRN and ack boxes are refilled, so
-            ' they keep whatever they showed before.
+            ' With no rows the IRN and ack boxes are cleared and the method returns here.
+            txtirnno.Text = ""
+            txtackno.Text = ""
             Exit Sub
 
 
