@@ -18,6 +18,7 @@ Partial Public Class Form1
         cmdsql = New SqlCommand("Select  invtyp from vw_prQrCodeEinvDet where snoinv=" & snoinv & "", conn2)
         conn2.Open()
         DataReader = cmdsql.ExecuteReader
+        invtypstr = ""
         If DataReader.Read Then
             Try
                 invtypstr = DataReader("invtyp")
@@ -43,6 +44,8 @@ Partial Public Class Form1
             report.SetDataSource(ds)
             ' Prints three collated copies; start and end page 0 print every page.
             report.PrintToPrinter(3, True, 0, 0)
+            report.Close()
+            report.Dispose()
         Else
             Dim report As New EInvPCDN
             Dim da As SqlDataAdapter
@@ -55,6 +58,8 @@ Partial Public Class Form1
             da.Dispose()
             report.SetDataSource(ds)
             report.PrintToPrinter(3, True, 0, 0)
+            report.Close()
+            report.Dispose()
         End If
 
 
@@ -154,6 +159,7 @@ Partial Public Class Form1
                 Dim da As New SqlDataAdapter("SELECT * FROM vw_prQrCodeEinvDet WHERE snoinv=" & snoinv, conn2)
                 da.SelectCommand.CommandTimeout = 500
                 da.Fill(ds, "vw_prQrCodeEinvDet")
+                da.Dispose()
 
                 rpt.SetDataSource(ds)
 
@@ -162,6 +168,8 @@ Partial Public Class Form1
                 Dim filePath As String = Path.Combine(folderPath, fileName)
 
                 rpt.ExportToDisk(ExportFormatType.PortableDocFormat, filePath)
+                rpt.Close()
+                rpt.Dispose()
 
             Next
 
@@ -226,8 +234,8 @@ Partial Public Class Form1
 
                 Dim plainstr = getPlainString(keystr)
 
-                txtshiplegalnm.Text = getResultStr(plainstr, "tradeNam")
-                txtshiptradenm.Text = getResultStr(plainstr, "lgnm")
+                txtshiplegalnm.Text = getResultStr(plainstr, "lgnm")
+                txtshiptradenm.Text = getResultStr(plainstr, "tradeNam")
                 txtShipadd.Text = getResultStr(plainstr, "loc")
                 ' The "st" lookup starts from "pradr", so it reads the key in the principal
                 ' address and not an earlier key starting with "st".
@@ -269,6 +277,7 @@ Partial Public Class Form1
                     ' City is stored in upper case; the other fields keep their case.
                     cmd.Parameters.AddWithValue("@supcityNm", UCase(Trim(txtshipcity.Text)))
                     cmd.Parameters.AddWithValue("@BuyPinCd", Trim(txtshippincd.Text))
+                    cmd.Parameters.AddWithValue("@GStatus", "")
                     cmd.Transaction = transaction
 
                     cmd.ExecuteNonQuery()

@@ -71,6 +71,11 @@ Namespace CrystalDecisions.CrystalReports.Engine
             Render().WritePdf(fileName)
         End Sub
 
+        ' Lets go of the report's data; the report shows no pages until SetDataSource is called again.
+        Public Overridable Sub Close()
+            data = Nothing
+        End Sub
+
     End Class
 
     Public Class ReportClass
