@@ -48,9 +48,10 @@ Public Class FrmGStMasters
             End If
             If conn2.State = ConnectionState.Open Then conn2.Close()
         Catch ex As Exception
-            ' Load errors are not shown; the form opens with whatever fields were filled before
-            ' the failure.
+            ' Load errors are shown, so fields left blank or partly filled are not taken for the
+            ' stored details.
             If conn2.State = ConnectionState.Open Then conn2.Close()
+            MsgBox(ex.Message)
         End Try
     End Sub
 
