@@ -101,8 +101,8 @@ Public Class FrmMaterialMaster
         shodet()
     End Sub
     ''' <summary>
-    ''' Loads the clicked row into the edit fields. The outer Catch swallows every error, so the
-    ''' fields keep their earlier values.
+    ''' Loads the clicked row into the edit fields. On any error the message is shown and the
+    ''' material name is cleared, so Modify cannot save the earlier values onto this row.
     ''' </summary>
     Sub shodet()
         Try
@@ -115,15 +115,6 @@ Public Class FrmMaterialMaster
             MyReader = Cmd.ExecuteReader
             If MyReader.Read Then
                 txtName.Text = MyReader("mtrl")
-                Try
-                    ' FindStringExact returns -1 when there is no match, which clears the
-                    ' selection. A DBNull value throws instead and falls back to the first item.
-                    ' When the index changes, SelectedIndexChanged runs bindgrid on this same
-                    ' connection.
-                    cmbMatTyp.SelectedIndex = cmbMatTyp.FindStringExact(MyReader("grp"))
-                Catch ex As Exception
-                    cmbMatTyp.SelectedIndex = 0
-                End Try
                 Try
                     cbunit.SelectedIndex = cbunit.FindStringExact(MyReader("wtunit"))
                 Catch ex As Exception
@@ -146,9 +137,19 @@ Public Class FrmMaterialMaster
                 Catch ex As Exception
                     txtSp.Text = ""
                 End Try
+                Try
+                    ' FindStringExact returns -1 when there is no match, which clears the
+                    ' selection. A DBNull value throws instead and falls back to the first item.
+                    ' When the index changes, SelectedIndexChanged runs bindgrid on this same
+                    ' connection, so the type is set after the other fields are read.
+                    cmbMatTyp.SelectedIndex = cmbMatTyp.FindStringExact(MyReader("grp"))
+                Catch ex As Exception
+                    cmbMatTyp.SelectedIndex = 0
+                End Try
             End If
         Catch ex As Exception
-
+            txtName.Text = ""
+            MsgBox(ex.Message)
         End Try
         If conn2.State = ConnectionState.Open Then
             conn2.Close()
