@@ -3,7 +3,7 @@ Imports System.Globalization
 Imports System.Security.Cryptography.X509Certificates
 ''' <summary>
 ''' Lists the buyers whose buyId is null and edits them. Add inserts a new row; Modify overwrites
-''' the grid's current row.
+''' the row whose legal name is typed.
 ''' </summary>
 Public Class FrmPartyDetails
     Dim dr As SqlDataReader
@@ -36,6 +36,7 @@ Public Class FrmPartyDetails
             bindingSource1.DataSource = table
             dgitems.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCellsExceptHeader)
         Catch ex As SqlException
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -239,12 +240,9 @@ Public Class FrmPartyDetails
 
         transaction = conn2.BeginTransaction()
         Try
-            ' The row updated is the grid's current row, not the row the name check matched.
-            Dim cmd As New SqlCommand("update tblsupdetUtil  set StateNm=@StateNm,GStNo=@GStNo,LegalNm=@LegalNm ,TradeNm=@TradeNm,Add1=@Add1 , Add2=@Add2 ,PinCd=@PinCd,StCd=@StCd ,Ph=@Ph ,Email=@Email where sno=@sno ", conn2)
+            ' The row updated is the row the name check matched.
+            Dim cmd As New SqlCommand("update tblsupdetUtil  set StateNm=@StateNm,GStNo=@GStNo,LegalNm=@LegalNm ,TradeNm=@TradeNm,Add1=@Add1 , Add2=@Add2 ,PinCd=@PinCd,StCd=@StCd ,Ph=@Ph ,Email=@Email where LegalNm=@LegalNm and buyId is null ", conn2)
 
-            ' With an empty grid CurrentRow is Nothing. The exception rolls back and shows its
-            ' message.
-            cmd.Parameters.AddWithValue("@sno", Val(dgitems.CurrentRow.Cells(0).Value))
             cmd.Parameters.Add(New SqlParameter("@StateNm", cbState.Text))
             cmd.Parameters.Add(New SqlParameter("@TradeNm", Trim(txtTradeNm.Text)))
             cmd.Parameters.Add(New SqlParameter("@StCd", Val(cbState.SelectedValue)))
