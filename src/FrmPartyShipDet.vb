@@ -227,14 +227,13 @@ Public Class FrmPartyShipDet
     End Sub
 
     ''' <summary>
-    ''' The existence check only needs some row for this buyer and location. The row that gets
-    ''' rewritten is the one currently selected in the grid, found by its sno.
+    ''' The existence check looks for the row currently selected in the grid, by its sno. That
+    ''' same row is the one that gets rewritten.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         If conn2.State = ConnectionState.Open Then conn2.Close()
-        cmdsql = New SqlClient.SqlCommand("Select count(*) from [tblsupdetUtil] where buyid=@buyid and Loc=@loc ", conn2)
-        cmdsql.Parameters.AddWithValue("@buyid", cbParty.SelectedValue)
-        cmdsql.Parameters.AddWithValue("@loc", Trim(txtloctn.Text))
+        cmdsql = New SqlClient.SqlCommand("Select count(*) from [tblsupdetUtil] where sno=@sno ", conn2)
+        cmdsql.Parameters.AddWithValue("@sno", If(dgitems.CurrentRow Is Nothing, 0, Val(dgitems.CurrentRow.Cells(0).Value)))
         conn2.Open()
         DataReader = cmdsql.ExecuteReader
         If DataReader.Read Then
