@@ -47,8 +47,8 @@ Public Class MaterialMaster
     Dim SQL As String
 
     ''' <summary>
-    ''' Fills the rate grid for the buyer in cmbBuyer. Any failure is swallowed, so the grid keeps
-    ''' its previous rows and no message is shown.
+    ''' Fills the rate grid for the buyer in cmbBuyer. When the query fails the grid is cleared and the
+    ''' error message is shown.
     ''' </summary>
     Public Sub bindgridrates()
         If conn.State = ConnectionState.Open Then
@@ -81,6 +81,9 @@ Public Class MaterialMaster
 
             End Try
 
+        Catch ex As SqlException
+            dgmatrt.DataSource = Nothing
+            MsgBox(ex.Message)
         Catch ex As Exception
         End Try
     End Sub
@@ -298,7 +301,7 @@ Public Class MaterialMaster
         shodet()
     End Sub
     ''' <summary>
-    ''' This loads the name and rate of the clicked material into the edit boxes, keyed by sno from
+    ''' This loads the name, rate, HSN code and material id of the clicked material into the edit boxes, keyed by sno from
     ''' the first grid column.
     ''' </summary>
     Public Sub shodet()
@@ -319,6 +322,8 @@ Public Class MaterialMaster
             Catch ex As Exception
                 tbrt.Text = 0
             End Try
+            txtgstcd.Text = If(IsDBNull(dr.Item("HSNCd")), "", dr.Item("HSNCd").ToString())
+            txtminid.Text = If(IsDBNull(dr.Item("MinId")), "", dr.Item("MinId").ToString())
 
         End If
         If conn.State = ConnectionState.Open Then
