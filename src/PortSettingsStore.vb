@@ -145,7 +145,7 @@ Public Module PortSettingsStore
                   "BEGIN " &
                   "CREATE TABLE dbo.tbl_PortSettings (" &
                   "Username varchar(100) Not Null," &
-                  "MachineName varchar(128) NOT NULL PRIMARY KEY, " &
+                  "MachineName varchar(128) NOT NULL, " &
                   "PortName varchar(50) NULL, " &
                   "BaudRate int NULL, " &
                   "DataBits int NULL, " &
@@ -156,7 +156,8 @@ Public Module PortSettingsStore
                   "DtrEnable bit NOT NULL DEFAULT 1, " &
                   "ReadTimeout int NOT NULL DEFAULT 200, " &
                   "ReceivedBytesThreshold int NOT NULL DEFAULT 1, " &
-                  "UpdatedOn datetime NOT NULL DEFAULT GETDATE()) " &
+                  "UpdatedOn datetime NOT NULL DEFAULT GETDATE(), " &
+                  "PRIMARY KEY (MachineName, Username)) " &
                   "END"
         Using command = New SqlCommand(sql, connection)
             command.ExecuteNonQuery()
