@@ -66,9 +66,11 @@ Public Class PortTest
             End If
 
         Catch ex As Exception
-            ' Any failure, such as a busy or missing port, is silenced here. The button is renamed
+            ' Any failure, such as a busy or missing port, is reported here. The button is renamed
             ' only after Open succeeds, so a failed open leaves it on "Connect".
             SerialPort1.Close()
+            Label6.Text = "Port isn't Open...."
+            MsgBox("Unable to open port: " & ex.Message)
         End Try
     End Sub
     Private Sub cmbportname_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbportname.SelectedIndexChanged
@@ -146,6 +148,9 @@ Public Class PortTest
 
         Catch ex As TimeoutException
             Return "Error: Serial Port read timed out."
+        Catch ex As Exception
+            Timer1.Enabled = False
+            Return "Error: " & ex.Message
         End Try
     End Function
     Private Sub RichTextBox1_TextChanged(sender As Object, e As EventArgs) Handles RichTextBox1.TextChanged
@@ -158,7 +163,7 @@ Public Class PortTest
             ' Once the log holds more than 2000 tokens it is reset, which raises TextChanged
             ' again.
             If len > 2000 Then
-                RichTextBox1.Text = 0
+                RichTextBox1.Text = ""
             End If
         Catch ex As Exception
         End Try
