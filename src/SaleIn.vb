@@ -107,16 +107,23 @@ Public Class SaleIn
          Return ""
       End Try
    End Function
+   Private scalePendingText As String = ""
    Private Sub tmrread_Tick(sender As Object, e As EventArgs) Handles tmrread.Tick
       Dim Mydata = ReceiveSerialData()
       If String.IsNullOrEmpty(Mydata) Then Return
+
+      ' A reading cut short at the end of the data waits for the rest in the next tick.
+      Mydata = scalePendingText & Mydata
+      scalePendingText = Regex.Match(Mydata, "[+-]?\d*\z").Value
+      Mydata = Mydata.Substring(0, Mydata.Length - scalePendingText.Length)
+      If Mydata = "" Then Return
 
       textbox2.Text += Mydata & " "
 
       Dim M1 As String
       M1 = Regex.Replace(Mydata, "k", "")
       ' Assigning Text raises TextChanged, which also parses the weight. After this only the
-      ' latest chunk, minus "k" characters, stays in the box.
+      ' latest complete readings, minus "k" characters, stay in the box.
       textbox2.Text = M1
       textbox2.SelectionStart = textbox2.Text.Length
       UpdateCurrentPortWeight()
@@ -220,7 +227,13 @@ Public Class SaleIn
       End If
       ' The images are written before the insert, so if the insert fails the files stay on disk.
       ' The array always has two entries, and an entry is empty when that preview had no image.
-      Dim imagePaths() As String = SaveSaleInImagesToLanvalin()
+      Dim imagePaths() As String
+      Try
+         imagePaths = SaveSaleInImagesToLanvalin()
+      Catch ex As Exception
+         MessageBox.Show(ex.Message)
+         Exit Sub
+      End Try
       Dim lanvalinImage1Url As String = If(imagePaths.Length > 0, imagePaths(0), "")
       Dim lanvalinImage2Url As String = If(imagePaths.Length > 1, imagePaths(1), "")
 
