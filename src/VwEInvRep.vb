@@ -1,6 +1,7 @@
 Imports Microsoft.Reporting.WinForms
 Imports System.IO
 Imports System.Data.SqlClient
+Imports System.Globalization
 
 
 ''' <summary>
@@ -90,8 +91,8 @@ Public Class VwEInvRep
         Dim cmd As SqlCommand = New SqlCommand(sqlQuery, conn2)
         ' Dates are sent as text such as "05/Mar/24" for SQL Server to compare with InvDt. BETWEEN
         ' includes both end dates.
-        cmd.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy")))
-        cmd.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy")))
+        cmd.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        cmd.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
         ' The chosen sale type is echoed as the tinnop column on every row, beside frmdt and todt.
         cmd.Parameters.Add(New SqlParameter("@tinnop", cmbTax.Text))
         Dim da As New SqlDataAdapter(cmd)
