@@ -168,14 +168,22 @@ Public Class VwSalesCan
         ' it changes only once per second.
         Dim xmlnm As String = "D:\" & Now.ToString("ddMMMyyHHmmss") & "CanSale.xml"
 
-        vwds.WriteXml(xmlnm)
+        Dim written As Boolean = True
+        Try
+            vwds.WriteXml(xmlnm)
+        Catch ex As Exception
+            written = False
+            MsgBox(ex.Message)
+        End Try
         da.Dispose()
         cmd.Dispose()
         If conn.State = ConnectionState.Open Then
             conn.Close()
         End If
 
-        MsgBox("Entry Written  to File:-" & xmlnm)
+        If written Then
+            MsgBox("Entry Written  to File:-" & xmlnm)
+        End If
 
     End Sub
     ''' <summary>
@@ -260,9 +268,10 @@ fileNameExtension, FileMode.Create)
     ''' </summary>
     Private Sub PrintPage(sender As Object, ev As PrintPageEventArgs)
 
-        Dim pageImage As New Metafile(m_streams(m_currentPageIndex))
+        Using pageImage As New Metafile(m_streams(m_currentPageIndex))
 
-        ev.Graphics.DrawImage(pageImage, ev.PageBounds)
+            ev.Graphics.DrawImage(pageImage, ev.PageBounds)
+        End Using
 
         m_currentPageIndex += 1
         ev.HasMorePages = (m_currentPageIndex < m_streams.Count)
@@ -285,6 +294,9 @@ fileNameExtension, FileMode.Create)
             Dim msg As String = String.Format("Can't find printer ""{0}"".",
                 printerName)
             Console.WriteLine(msg)
+            For Each stream As Stream In m_streams
+                stream.Close()
+            Next
             Return
         End If
 
