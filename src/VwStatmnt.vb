@@ -178,9 +178,8 @@ Public Class VwStatmnt
  ByVal encoding As System.Text.Encoding,
  ByVal mimeType As String,
  ByVal willSeek As Boolean) As System.IO.Stream
-        ' One file per rendered page, resolved against the current working directory, and
-        ' FileMode.Create overwrites a file of the same name.
-        Dim stream As System.IO.Stream = New System.IO.FileStream("..\..\..\..\..\" & name & "." & fileNameExtension, FileMode.Create)
+        ' One in-memory stream per rendered page.
+        Dim stream As System.IO.Stream = New System.IO.MemoryStream()
 
         m_streams.Add(stream)
         Return stream
@@ -210,8 +209,9 @@ Public Class VwStatmnt
     End Sub
     Private Sub PrintPage(ByVal sender As Object,
            ByVal ev As PrintPageEventArgs)
-        Dim pageImage As New Metafile(m_streams(m_currentPageIndex))
-        ev.Graphics.DrawImage(pageImage, ev.PageBounds)
+        Using pageImage As New Metafile(m_streams(m_currentPageIndex))
+            ev.Graphics.DrawImage(pageImage, ev.PageBounds)
+        End Using
         m_currentPageIndex += 1
         ' Printing stops once the page counter reaches the number of rendered pages.
         ev.HasMorePages = (m_currentPageIndex < m_streams.Count)
@@ -223,18 +223,21 @@ Public Class VwStatmnt
         End If
         Dim printDoc As New PrintDocument()
         printDoc.PrinterSettings.PrinterName = printerName
-        If Not printDoc.PrinterSettings.IsValid Then
-            Dim msg As String = String.Format(
+        Try
+            If Not printDoc.PrinterSettings.IsValid Then
+                Dim msg As String = String.Format(
  "Can't find printer ""{0}"".", printerName)
-            Console.WriteLine(msg)
-            Return
-        End If
-        AddHandler printDoc.PrintPage, AddressOf PrintPage
-        printDoc.Print()
-        ' The streams stay open until Print returns because PrintPage reads them during printing.
-        For Each stream As Stream In m_streams
-            stream.Close()
-        Next
+                Console.WriteLine(msg)
+                Return
+            End If
+            AddHandler printDoc.PrintPage, AddressOf PrintPage
+            printDoc.Print()
+        Finally
+            ' The streams stay open until Print returns because PrintPage reads them during printing.
+            For Each stream As Stream In m_streams
+                stream.Close()
+            Next
+        End Try
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
