@@ -103,15 +103,15 @@ Public Module WeighbridgeApiSettingsStore
             connection.Open()
             EnsureTable(connection)
 
-            ' The existence check and the UPDATE match on username alone, so an existing row keeps
-            ' the MachineName it was created with. Only a new row takes the current machine name.
+            ' The existence check and the UPDATE match on machine name and username, the same key
+            ' that LoadSettings reads. A new row takes the current machine name.
             ' Because MachineName is the primary key, that INSERT fails if another user's row
             ' already holds this machine name.
-            Dim sql As String = "IF EXISTS (SELECT 1 FROM dbo.tbl_WeighbridgeApiSettings WHERE   username=@Username) " &
+            Dim sql As String = "IF EXISTS (SELECT 1 FROM dbo.tbl_WeighbridgeApiSettings WHERE MachineName = @MachineName AND username=@Username) " &
                                 "BEGIN " &
                                 "UPDATE dbo.tbl_WeighbridgeApiSettings " &
                                 "SET BaseUrl = @BaseUrl, WBId = @WBId, LesseeId = @LesseeId, MineralId = @MineralId, RefreshToken = @RefreshToken, ApiToken = @ApiToken, UpdatedOn = GETDATE() " &
-                                "WHERE username=@Username " &
+                                "WHERE MachineName = @MachineName AND username=@Username " &
                                 "END " &
                                 "ELSE " &
                                 "BEGIN " &
