@@ -173,6 +173,8 @@ Partial Public Class frmCRNDBN
             End If
             If conn2.State = ConnectionState.Open Then conn2.Close()
         Catch ex As Exception
+            If conn2.State = ConnectionState.Open Then conn2.Close()
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -264,7 +266,7 @@ Partial Public Class frmCRNDBN
                 Try
                     lbllastinv.Text = reader.Item(0)
                 Catch ex As Exception
-                    tbrt.Text = 0
+                    lbllastinv.Text = ""
                 End Try
             End If
         Catch ex As Exception
