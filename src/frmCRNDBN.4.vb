@@ -179,7 +179,7 @@ Partial Public Class frmCRNDBN
                 cmd112.Transaction = tran
                 cmd112.ExecuteNonQuery()
                 Dim sSQL111 As String = ""
-                sSQL111 = "update tblshipsupdet set ShipStNm=@ShipStNm,shipgstno=@shipgstno, ShipLegalNm=@ShipLegalNm ,ShipTradeNm=@ShipTradeNm,ShippAdd1=@ShippAdd1 ,ShipCity=@ShipCity where destntn=@destntn and buyid=@BuyId"
+                sSQL111 = "insert into tblshipsupdet (ShipStNm,shipgstno,ShipLegalNm,ShipTradeNm,ShippAdd1,ShippAdd2,ShipCity,ShipPinCd,ShipStCd,destntn,buyid) values (@ShipStNm,@shipgstno,@ShipLegalNm,@ShipTradeNm,@ShippAdd1,@ShippAdd2,@ShipCity,@ShipPinCd,@ShipStCd,@destntn,@BuyId)"
                 Dim cmd111 = New SqlCommand(sSQL111, conn)
 
                 cmd111.Parameters.AddWithValue("@ShipStNm", Trim(cbshipstate.Text))
@@ -212,7 +212,7 @@ Partial Public Class frmCRNDBN
 
                         Dim irnno As String = generate_IRN_QR()
 
-                        Dim crp As New EInvPCDN
+                        Using crp As New EInvPCDN
                         Dim da3 As SqlDataAdapter
                         Dim ds39 As New DataSet1
                         ds39.EnforceConstraints = False
@@ -228,6 +228,7 @@ Partial Public Class frmCRNDBN
 
                         ' Three collated copies. Start and end page 0 print every page.
                         crp.PrintToPrinter(3, True, 0, 0)
+                        End Using
                     Catch ex As Exception
                         MsgBox(ex.Message)
                     End Try
@@ -282,7 +283,7 @@ Partial Public Class frmCRNDBN
                 End Try
 
             Catch ex As Exception
-                ' Undoes the insert, delete and update when any of them fails, then shows the
+                ' Undoes the inserts and the delete when any of them fails, then shows the
                 ' error and leaves the form unchanged.
                 tran.Rollback()
                 If conn.State = ConnectionState.Open Then conn.Close()
@@ -342,11 +343,11 @@ Partial Public Class frmCRNDBN
 
             Return invidnew
         Catch ex As Exception
-
+            Throw
         End Try
 
-        ' If the lookup throws, the error is swallowed and control reaches here, so the function
-        ' returns the Integer default 0.
+        ' If the lookup throws, the error is passed on to the caller, so the function does not
+        ' return a value for a failed lookup.
         If conn.State = ConnectionState.Open Then conn.Close()
     End Function
     Public Function generate_IRN_QR() As String
