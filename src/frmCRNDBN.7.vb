@@ -48,9 +48,9 @@ Partial Public Class frmCRNDBN
             If dr.Read Then
 
                 Try
-                    txtshipcity.Text = dr("deladd1")
+                    txtShipadd.Text = dr("deladd1")
                 Catch ex As Exception
-                    txtshipcity.Text = ""
+                    txtShipadd.Text = ""
                 End Try
                 Try
                     txtshipcity.Text = dr("deladd2")
