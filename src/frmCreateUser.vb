@@ -160,6 +160,7 @@ Public Class frmCreateUser
             dgitems.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCellsExceptHeader)
 
         Catch ex As SqlClient.SqlException
+            MsgBox(ex.Message)
         End Try
     End Sub
 
