@@ -49,7 +49,7 @@ Public Class frmMain
         If conn2.State = ConnectionState.Open Then conn2.Close()
         Dim SQLTrans As SqlTransaction = Nothing
 
-        ' This opens conn, while conn2 is the connection that gets closed.
+        ' This opens conn, which is closed again once the update ends.
         conn.Open()
         SQLTrans = conn.BeginTransaction
         Try
@@ -66,11 +66,15 @@ Public Class frmMain
             cmd5.ExecuteNonQuery()
             SQLTrans.Commit()
             MsgBox("Token Removed Successfully")
-            If conn2.State = ConnectionState.Open Then conn2.Close()
+            If conn.State = ConnectionState.Open Then conn.Close()
 
         Catch ex As Exception
-            SQLTrans.Commit()
-            If conn2.State = ConnectionState.Open Then conn2.Close()
+            Try
+                SQLTrans.Rollback()
+            Catch
+            End Try
+            If conn.State = ConnectionState.Open Then conn.Close()
+            MsgBox(ex.Message)
         End Try
 
     End Sub
