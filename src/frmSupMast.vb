@@ -43,7 +43,7 @@ Public Class frmSupMast
                 GetData("select Id, OurGStNo ,OurLegalNm ,OurAdd1 ,OurAdd2 ,OurLoc ,OurPinCd,OurStCd ,OurPh ,OurEmail from tblEInvMast ")
 
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
 
         Catch ex As Exception
@@ -133,7 +133,7 @@ Public Class frmSupMast
                     cbState.SelectedIndex = cbState.FindStringExact(dr("OurStateNm2"))
 
                 Catch ex As Exception
-
+                    cbState.SelectedIndex = -1
                 End Try
 
                 Try
@@ -154,7 +154,7 @@ Public Class frmSupMast
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
         If conn2.State = ConnectionState.Open Then
@@ -436,6 +436,7 @@ Public Class frmSupMast
             ' Resize the controls on the form. 
             dgitems.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCellsExceptHeader)
         Catch ex As SqlException
+            MsgBox(ex.Message)
         End Try
     End Sub
 
