@@ -180,9 +180,8 @@ Partial Public Class EnterSale
         End Try
     End Function
     Private Function CreateStream(name As String, fileNameExtension As String, encoding As Encoding, mimeType As String, willSeek As Boolean) As Stream
-        ' Render calls this once per page. The relative path resolves against the current
-        ' directory, five levels up, and FileMode.Create overwrites any file with the same name.
-        Dim stream As Stream = New FileStream("..\..\..\..\..\" & name & "." & fileNameExtension, FileMode.Create)
+        ' Render calls this once per page; each page goes into its own in-memory stream.
+        Dim stream As Stream = New MemoryStream()
         m_streams.Add(stream)
         Return stream
     End Function
@@ -207,6 +206,7 @@ Partial Public Class EnterSale
         ' PageBounds covers the whole sheet, so the image is stretched to the paper size rather
         ' than the printable area.
         ev.Graphics.DrawImage(pageImage, ev.PageBounds)
+        pageImage.Dispose()
 
         m_currentPageIndex += 1
         ev.HasMorePages = (m_currentPageIndex < m_streams.Count)

@@ -128,11 +128,19 @@ Public Class VwEInvRep
         ' The name looks like "D:\05Mar24143012XML.xml", so two exports in the same second get the
         ' same file name.
         Dim FILENAME As String = "D:\" & Now.ToString("ddMMMyyHHmmss") & "XML.xml"
-        ds.WriteXml(FILENAME)
+        Dim written As Boolean = True
+        Try
+            ds.WriteXml(FILENAME)
+        Catch ex As Exception
+            written = False
+            MsgBox(ex.Message)
+        End Try
         da.Dispose()
         cmd.Dispose()
         If conn.State = ConnectionState.Open Then conn.Close()
-        MsgBox("Entry Written  to File:-" & FILENAME)
+        If written Then
+            MsgBox("Entry Written  to File:-" & FILENAME)
+        End If
     End Sub
 
     Private Sub VwEInvRep_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -233,8 +233,7 @@ Public Class VwSalesCan
     Private Function CreateStream(name As String,
                                   fileNameExtension As String, encoding As Encoding,
                                   mimeType As String, willSeek As Boolean) As Stream
-        Dim stream As New FileStream("..\..\..\..\..\" & name & "." &
-fileNameExtension, FileMode.Create)
+        Dim stream As New MemoryStream()
 
         m_streams.Add(stream)
         Return stream
@@ -347,7 +346,7 @@ fileNameExtension, FileMode.Create)
             Dim DS As New DataSet
             DS.Tables.Add(DT)
 
-            Dim exportFilePath As String = "C:\'" & Now & "'+XML.xml"
+            Dim exportFilePath As String = "C:\" & Now.ToString("ddMMMyyHHmmss") & "XML.xml"
             DT.WriteXml(exportFilePath)
 
 

@@ -309,7 +309,7 @@ Public Class VwStatmnt
 
         cmd2.Parameters.Add(New SqlParameter("@frmdt", dtp1.Value.ToString("dd/MMM/yy")))
         cmd2.Parameters.Add(New SqlParameter("@todt", dtp2.Value.ToString("dd/MMM/yy")))
-        cmd2.Parameters.Add(New SqlParameter("@buyno", cmbBuyer.SelectedValue))
+        cmd2.Parameters.Add(New SqlParameter("@buyno", If(cmbBuyer.SelectedValue, DBNull.Value)))
         cmd2.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy")))
         cmd2.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy")))
         Dim da As SqlDataAdapter = New SqlDataAdapter(cmd2)
@@ -318,13 +318,21 @@ Public Class VwStatmnt
         ' same second write to one file.
         Dim path As String = "D:\" + Now.ToString("ddMMMyyHHmmss") + "XML.xml"
 
-        ds.WriteXml(path)
+        Dim written As Boolean = True
+        Try
+            ds.WriteXml(path)
+        Catch ex As Exception
+            written = False
+            MsgBox(ex.Message)
+        End Try
         da.Dispose()
         cmd2.Dispose()
         If conn.State = ConnectionState.Open Then
             conn.Close()
         End If
-        MsgBox("Entry Written  to File:-" & path)
+        If written Then
+            MsgBox("Entry Written  to File:-" & path)
+        End If
 
 
     End Sub
@@ -355,7 +363,7 @@ Public Class VwStatmnt
 
             AXN.Tables.Add(dt)
 
-            Dim path As String = "D:\'" & Now & "'+XML.xml"
+            Dim path As String = "D:\" & Now.ToString("ddMMMyyHHmmss") & "XML.xml"
             dt.WriteXml(path)
 
         Catch ex As Exception

@@ -298,7 +298,7 @@ FROM            tbl_saleDataMast LEFT OUTER JOIN
     ''' directory, and FileMode.Create overwrites an existing file.
     ''' </summary>
     Private Function CreateStream(name As String, fileNameExtension As String, encoding As Encoding, mimeType As String, willSeek As Boolean) As Stream
-        Dim stream = New FileStream("..\..\..\..\..\" + name + "." + fileNameExtension, FileMode.Create)
+        Dim stream = New MemoryStream()
         m_streams.Add(stream)
         Return stream
     End Function
@@ -327,6 +327,7 @@ FROM            tbl_saleDataMast LEFT OUTER JOIN
         ' Each page image is drawn to the full page, because the margins are already inside the
         ' EMF.
         ev.Graphics.DrawImage(pageImage, ev.PageBounds)
+        pageImage.Dispose()
         m_currentPageIndex += 1
         ev.HasMorePages = (m_currentPageIndex < m_streams.Count)
     End Sub
