@@ -210,6 +210,7 @@ Partial Public Class EnterSale
                 End Try
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             ' Closing the connection also closes the reader still held in dr.
             If conn2.State = ConnectionState.Open Then

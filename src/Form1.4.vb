@@ -162,6 +162,10 @@ Partial Public Class Form1
                     txtirnno.Text = ""
                 End Try
             End If
+        Catch ex As SqlException
+            txtackno.Text = ""
+            txtirnno.Text = ""
+            MsgBox(ex.Message)
         Catch ex As Exception
         End Try
         If conn2.State = ConnectionState.Open Then conn2.Close()

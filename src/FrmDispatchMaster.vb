@@ -61,10 +61,10 @@ Public Class FrmDispatchMaster
                 End Try
                 Try
                     ' FindStringExact returns -1 when no state matches, and that clears the
-                    ' selection. A NULL StateNm throws instead, so the previous state stays
-                    ' selected.
+                    ' selection. A NULL StateNm throws instead, and the Catch clears it too.
                     cbState.SelectedIndex = cbState.FindStringExact(dr.Item("StateNm"))
                 Catch ex As Exception
+                    cbState.SelectedIndex = -1
                 End Try
                 Try
                     txtLegNm.Text = dr.Item("LegalNm")
@@ -292,6 +292,7 @@ Public Class FrmDispatchMaster
             ' Resize the master DataGridView columns to fit the newly loaded data.
             dgitems.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCellsExceptHeader)
         Catch ex As SqlException
+            MsgBox(ex.Message)
         End Try
     End Sub
     ''' <summary>

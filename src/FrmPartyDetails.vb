@@ -335,10 +335,11 @@ Public Class FrmPartyDetails
                     txtTradeNm.Text = ""
                 End Try
                 Try
-                    ' No exact match gives -1, which clears the selection. A NULL state keeps the
-                    ' previous selection.
+                    ' No exact match gives -1, which clears the selection. A NULL state clears it
+                    ' too.
                     cbState.SelectedIndex = cbState.FindStringExact(dr("StateNm"))
                 Catch ex As Exception
+                    cbState.SelectedIndex = -1
                 End Try
                 Try
                     txtLegNm.Text = dr("LegalNm")

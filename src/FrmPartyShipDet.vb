@@ -73,10 +73,11 @@ Public Class FrmPartyShipDet
                 End Try
                 Try
                     ' FindStringExact returns -1 for a name that is not in the list, which clears
-                    ' the selection. A NULL name throws instead and leaves the previous state
-                    ' selected, since clearall does not touch cbState.
+                    ' the selection. A NULL name throws instead, and the Catch clears the selection
+                    ' too, since clearall does not touch cbState.
                     cbState.SelectedIndex = cbState.FindStringExact(dr.Item("StateNm"))
                 Catch ex As Exception
+                    cbState.SelectedIndex = -1
                 End Try
                 Try
                     txtLegNm.Text = dr.Item("LegalNm")
@@ -223,6 +224,7 @@ Public Class FrmPartyShipDet
             bindingSource1.DataSource = table
             dgitems.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCellsExceptHeader)
         Catch ex As SqlClient.SqlException
+            MsgBox(ex.Message)
         End Try
     End Sub
 

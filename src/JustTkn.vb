@@ -85,8 +85,11 @@ Public Class JustTkn
                 conn2.Close()
             End If
         Catch ex As Exception
-
-            trn.Commit()
+            Try
+                trn.Rollback()
+            Catch
+            End Try
+            MsgBox(ex.Message)
             If conn2.State = ConnectionState.Open Then
                 conn2.Close()
             End If
@@ -131,8 +134,11 @@ Public Class JustTkn
                 conn2.Close()
             End If
         Catch ex As Exception
-
-            trn.Commit()
+            Try
+                trn.Rollback()
+            Catch
+            End Try
+            MsgBox(ex.Message)
             If conn2.State = ConnectionState.Open Then
                 conn2.Close()
             End If
