@@ -287,6 +287,8 @@ Partial Public Class EnterSale
                         da3.Dispose()
                         crp.SetDataSource(ds39)
                         crp.PrintToPrinter(3, True, 0, 0)
+                        crp.Close()
+                        crp.Dispose()
                     Catch ex As Exception
                         MsgBox(ex.Message)
                     End Try

@@ -77,12 +77,11 @@ Partial Public Class EnterSale
                 Try
                     ' A database null cannot be assigned to Text, so the Catch blanks the box
                     ' instead.
-                    txtshipcity.Text = dr("deladd1")
+                    txtShipadd.Text = dr("deladd1")
                 Catch ex As Exception
-                    txtshipcity.Text = ""
+                    txtShipadd.Text = ""
                 End Try
                 Try
-                    ' This overwrites the value just set from deladd1.
                     txtshipcity.Text = dr("deladd2")
                 Catch ex As Exception
                     txtshipcity.Text = ""

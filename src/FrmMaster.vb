@@ -157,6 +157,7 @@ Public Class FrmMaster
                 ' The table name must match the DataSet1 table, or Fill adds a separate table that
                 ' the report does not read.
                 dadret.Fill(ds, "vw_prQrCodeEinvDet")
+                dadret.Dispose()
 
                 ' 🔹 Step 4: Set data
                 myReportDocument.SetDataSource(ds)
@@ -167,6 +168,8 @@ Public Class FrmMaster
 
                 ' 🔹 Step 6: Export to PDF
                 myReportDocument.ExportToDisk(ExportFormatType.PortableDocFormat, filepath)
+                myReportDocument.Close()
+                myReportDocument.Dispose()
             Next
 
             MsgBox("Done")

@@ -70,7 +70,7 @@ Partial Public Class frmCRNDBN
 
         End Try
         Try
-            lblamt.Text = Val(txtwt.Text) * 0.01 * tbTaxRt.Text * Val(tbrt.Text)
+            lblamt.Text = Val(txtwt.Text) * 0.01 * Val(tbTaxRt.Text) * Val(tbrt.Text)
             ' Amount with tax = weight * rate * (1 + tax rate / 100). For example, 10 * 50 = 500,
             ' plus 5% of 500 (25), gives 525. Val turns blank or non-numeric text into 0.
             lblamt.Text = Val(txtwt.Text) * Val(tbrt.Text) * 0.01 * Val(tbTaxRt.Text) + Val(txtwt.Text) * Val(tbrt.Text)

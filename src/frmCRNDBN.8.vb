@@ -172,7 +172,7 @@ Partial Public Class frmCRNDBN
                 Com3.ExecuteNonQuery()
 
                 Dim Query2 As String = ""
-                Query2 = "update tblshipsupdet set ShipStNm=@ShipStNm,shipgstno=@shipgstno, ShipLegalNm=@ShipLegalNm ,ShipTradeNm=@ShipTradeNm,ShippAdd1=@ShippAdd1 ,ShipCity=@ShipCity where destntn=@destntn and buyid=@BuyId"
+                Query2 = "insert into tblshipsupdet (ShipStNm,shipgstno,ShipLegalNm,ShipTradeNm,ShippAdd1,ShippAdd2,ShipCity,ShipPinCd,ShipStCd,destntn,buyid) values (@ShipStNm,@shipgstno,@ShipLegalNm,@ShipTradeNm,@ShippAdd1,@ShippAdd2,@ShipCity,@ShipPinCd,@ShipStCd,@destntn,@BuyId)"
 
                 Dim Com2 As New SqlCommand(Query2, conn)
                 Com2.Parameters.AddWithValue("@ShipStNm", Trim(cbshipstate.Text))
@@ -183,6 +183,7 @@ Partial Public Class frmCRNDBN
                 Com2.Parameters.AddWithValue("@ShipPinCd", Trim(txtshippincd.Text))
                 Com2.Parameters.AddWithValue("@ShipLegalNm", Trim(txtshiplegalnm.Text))
                 Com2.Parameters.AddWithValue("@ShippAdd1", Trim(txtShipadd.Text))
+                Com2.Parameters.AddWithValue("@ShippAdd2", Trim(txtshipadd2.Text))
                 Com2.Parameters.AddWithValue("@ShipCity", UCase(Trim(txtshipcity.Text)))
                 Com2.Parameters.AddWithValue("@ShipTradeNm", Trim(txtshiptradenm.Text))
                 Com2.Parameters.AddWithValue("@destntn", Trim(cmbloctn.Text))
