@@ -12,6 +12,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.ReportSource
 Imports CrystalDecisions.Shared
 Imports EInvoicing.TaxProCls
+Imports System.Globalization
 ''' <summary>
 ''' Screen for adding, changing and deleting rows of tblbanktranssale against a ledger row of
 ''' tblsupdet2. Balance and entry-detail reads use conn2; the grid, the combos and all writes use
@@ -311,10 +312,9 @@ Public Class CashRec
                     cmd.Parameters.AddWithValue("@OutAmt", 0)
                 End If
 
-                ' The date is sent as text in "dd/MMM/yy" form. The month abbreviation comes from
-                ' the current culture, so the server must be able to parse that culture's month
-                ' names.
-                cmd.Parameters.AddWithValue("@TrDt", dtp1.Value.ToString("dd/MMM/yy"))
+                ' The date is sent as text in "dd/MMM/yy" form, with the invariant culture's English
+                ' month abbreviation, whatever the machine's culture.
+                cmd.Parameters.AddWithValue("@TrDt", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture))
                 cmd.Parameters.AddWithValue("@LedgNo", Val(cmbBuyer.SelectedValue))
                 cmd.Parameters.AddWithValue("@Remarks", Trim(txtrem.Text))
                 cmd.Parameters.AddWithValue("@ModePay", Trim(cbTyp.Text))
@@ -405,7 +405,7 @@ Public Class CashRec
                     cmd.Parameters.AddWithValue("@OutAmt", 0)
                 End If
 
-                cmd.Parameters.AddWithValue("@TrDt", dtp1.Value.ToString("dd/MMM/yy"))
+                cmd.Parameters.AddWithValue("@TrDt", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture))
                 If chkLedg.Checked = True Then
                     cmd.Parameters.AddWithValue("@LedgNo", Val(cmbledg2.SelectedValue))
                 Else

@@ -363,11 +363,11 @@ Public Class CashRecRep
         myCommand.Parameters.Add(New SqlParameter("@OurLegalNm", "" & OurLegalNmPr))
         myCommand.Parameters.Add(New SqlParameter("@OurGstNo", "" & ourgstnopr))
         myCommand.Parameters.Add(New SqlParameter("@PinCd", "" & ourpincdpr))
-        myCommand.Parameters.Add(New SqlParameter("@frmdt", dtp1.Value.ToString("dd/MMM/yy")))
-        myCommand.Parameters.Add(New SqlParameter("@todt", dtp2.Value.ToString("dd/MMM/yy")))
+        myCommand.Parameters.Add(New SqlParameter("@frmdt", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        myCommand.Parameters.Add(New SqlParameter("@todt", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
         myCommand.Parameters.Add(New SqlParameter("@LedgNo", If(cmbBuyer.SelectedValue, DBNull.Value)))
-        myCommand.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy")))
-        myCommand.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy")))
+        myCommand.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        myCommand.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
 
         Dim da As New SqlDataAdapter(myCommand)
 
@@ -397,10 +397,10 @@ Public Class CashRecRep
         SQLstr = "SELECT  @frmdt as frmdt,@todt as todt,   tblbanktranssale.TrDt, tblbanktranssale.InAmt,tblbanktranssale.OutAmt, tblbanktranssale.Remarks, tblbanktranssale.ModePay, tblsupdet2.supfrm as Ledger FROM            tblbanktranssale INNER JOIN                          tblsupdet2 ON tblbanktranssale.LedgNo = tblsupdet2.sno  where  tblbanktranssale.TrDt between @appdt1 and @appdt2  order by tblbanktranssale.Trdt Asc"
 
         Dim myCommand As New SqlCommand(SQLstr, conn2)
-        myCommand.Parameters.Add(New SqlParameter("@frmdt", dtp1.Value.ToString("dd/MMM/yy")))
-        myCommand.Parameters.Add(New SqlParameter("@todt", dtp2.Value.ToString("dd/MMM/yy")))
-        myCommand.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy")))
-        myCommand.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy")))
+        myCommand.Parameters.Add(New SqlParameter("@frmdt", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        myCommand.Parameters.Add(New SqlParameter("@todt", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        myCommand.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        myCommand.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
 
         Dim da As New SqlDataAdapter(myCommand)
         da.Fill(DS, "SalesData")
@@ -447,11 +447,11 @@ Public Class CashRecRep
         myCommand.Parameters.Add(New SqlParameter("@OurLegalNm", "" & OurLegalNmPr))
         myCommand.Parameters.Add(New SqlParameter("@OurGstNo", "" & ourgstnopr))
         myCommand.Parameters.Add(New SqlParameter("@PinCd", "" & ourpincdpr))
-        myCommand.Parameters.Add(New SqlParameter("@frmdt", dtp1.Value.ToString("dd/MMM/yy")))
-        myCommand.Parameters.Add(New SqlParameter("@todt", dtp2.Value.ToString("dd/MMM/yy")))
+        myCommand.Parameters.Add(New SqlParameter("@frmdt", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        myCommand.Parameters.Add(New SqlParameter("@todt", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
         myCommand.Parameters.Add(New SqlParameter("@LedgNo", If(cmbBuyer.SelectedValue, DBNull.Value)))
-        myCommand.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy")))
-        myCommand.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy")))
+        myCommand.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        myCommand.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
 
         Dim da As New SqlDataAdapter(myCommand)
         da.Fill(DS, "SalesData")

@@ -2,6 +2,7 @@ Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Net
 Imports Microsoft.Reporting.WinForms
+Imports System.Globalization
 
 Partial Public Class EnterSale
     Inherits System.Windows.Forms.Form
@@ -214,7 +215,7 @@ Partial Public Class EnterSale
 
                 cmd.Parameters.AddWithValue("@destntn", Trim(cmbloctn.Text))
                 cmd.Parameters.AddWithValue("@trdtid", trdtId)
-                cmd.Parameters.AddWithValue("@ENTRYDt", dtp1.Value.ToString("dd/MMM/yy"))
+                cmd.Parameters.AddWithValue("@ENTRYDt", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture))
                 cmd.Parameters.AddWithValue("@deladd1", Trim(txtShipadd.Text))
                 cmd.Parameters.AddWithValue("@deladd2", Trim(txtshipcity.Text))
 

@@ -9,6 +9,7 @@ Imports System.Security.Cryptography.X509Certificates
 Imports System.Security.Cryptography
 Imports System.Math
 Imports OpenCvSharp.Dnn
+Imports System.Globalization
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
@@ -117,7 +118,7 @@ Partial Public Class Form1
         Dim cmd As SqlCommand = New SqlCommand(qry, conn2)
         ' The date is sent as text in dd/MMM/yy form, so matching invdt relies on SQL Server
         ' converting that text.
-        cmd.Parameters.AddWithValue("@invdt", DateTimePicker1.Value.ToString("dd/MMM/yy"))
+        cmd.Parameters.AddWithValue("@invdt", DateTimePicker1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture))
         Dim da As SqlDataAdapter = New SqlDataAdapter(cmd)
         Dim dt1 As DataTable = New DataTable("Publishers7")
         da.Fill(dt1)

@@ -5,6 +5,7 @@ Imports System.IO
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
+Imports System.Globalization
 
 Public Class FrmMaster
     Dim dr As SqlDataReader
@@ -34,8 +35,8 @@ Public Class FrmMaster
         Dim cmd As New SqlCommand(sqlstr, conn2)
         ' The dates are sent as text without a time, so both bounds are midnight of the chosen
         ' days.
-        cmd.Parameters.AddWithValue("@dtfrom", dtp1.Value.ToString("dd/MMM/yy"))
-        cmd.Parameters.AddWithValue("@dtto", dtp2.Value.ToString("dd/MMM/yy"))
+        cmd.Parameters.AddWithValue("@dtfrom", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture))
+        cmd.Parameters.AddWithValue("@dtto", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture))
         Dim sda99 As New SqlDataAdapter(cmd)
         Dim dt2 As New DataTable("Publishers7")
         sda99.Fill(dt2)
@@ -70,8 +71,8 @@ Public Class FrmMaster
         Dim sqlstr As String = "SELECT    distinct invno,snoinv FROM  vw_saledatamast  where  einvgen is not null and acknostr is not null and buyno=@buyno and invdt between @dtfrom  and @dtto  order by snoinv desc  "
         Dim cmd As New SqlCommand(sqlstr, conn2)
         cmd.Parameters.AddWithValue("@buyno", cbparty.SelectedValue)
-        cmd.Parameters.AddWithValue("@dtfrom", dtp1.Value.ToString("dd/MMM/yy"))
-        cmd.Parameters.AddWithValue("@dtto", dtp2.Value.ToString("dd/MMM/yy"))
+        cmd.Parameters.AddWithValue("@dtfrom", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture))
+        cmd.Parameters.AddWithValue("@dtto", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture))
         Dim sda99 As New SqlDataAdapter(cmd)
         Dim dt2 As New DataTable("Publishers7")
         sda99.Fill(dt2)

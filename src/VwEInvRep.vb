@@ -121,8 +121,8 @@ Public Class VwEInvRep
         sqlQuery = "SELECT  @appdt1 as frmdt,inamt=0,@appdt2 as todt,  * from vw_saledatamastallTr where salestatus is null and InvDt between @appdt1 and @appdt2 order by invidnew2"
 
         Dim cmd As SqlCommand = New SqlCommand(sqlQuery, conn2)
-        cmd.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy")))
-        cmd.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy")))
+        cmd.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        cmd.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
         Dim da As New SqlDataAdapter(cmd)
         da.Fill(ds, "SalesData")
         ' The name looks like "D:\05Mar24143012XML.xml", so two exports in the same second get the

@@ -1,5 +1,6 @@
 Imports Microsoft.Reporting.WinForms
 Imports System.Data.SqlClient
+Imports System.Globalization
 
 ''' <summary>
 ''' Shows the sales (not cancelled) between dtp1 and dtp2 in vwsales.rdlc, with the company heading.
@@ -22,8 +23,8 @@ Public Class VwSales
         Dim vwds As New DataSet
         Dim strSql As String = "SELECT @ourlegalnm as [OurLegalNm],@ouradd1 as [OurAdd1],@ouradd2 as [OurAdd2],@ourpincd as [OurPinCd],@ourph as [OurPh],@ourgstno as [OurGStNo],@appdt1 as frmdt,@appdt2 as todt, * from vw_saledatamast where salestatus is null and InvDt between @appdt1 and @appdt2 order by invidnew"
         Dim cmd As New SqlCommand(strSql, conn2)
-        cmd.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy")))
-        cmd.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy")))
+        cmd.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        cmd.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
         cmd.Parameters.Add(New SqlParameter("@ourlegalnm", "" & OurLegalNmPr))
         cmd.Parameters.Add(New SqlParameter("@ouradd1", "" & ouradd1pr))
         cmd.Parameters.Add(New SqlParameter("@ouradd2", "" & ouradd2pr))

@@ -4,6 +4,7 @@ Imports Microsoft.Reporting.WinForms
 Imports System.Drawing.Printing
 Imports System.Drawing.Imaging
 Imports System.Text
+Imports System.Globalization
 Public Class VwSalesCan
     Private m_currentPageIndex As Integer
     Private m_streams As IList(Of Stream)
@@ -107,16 +108,16 @@ Public Class VwSalesCan
         Dim strSql As String
 
         If ComboBox1.SelectedIndex = 0 Then
-            strSql = "SELECT  @ourlegalnm  as [OurLegalNm],      @ouradd1 as [OurAdd1],@ouradd2 as [OurAdd2],@ourpincd   as [OurPinCd],@ourph as [OurPh],@ourgstno as [OurGStNo],'" & dtp1.Value.ToString("dd/MMM/yy") & "' as frmdt,'" & dtp2.Value.ToString("dd/MMM/yy") & "' as todt,  * from vw_saledatamast where salestatus is not null  and InvDt between @appdt1 and @appdt2 order by invidnew"
+            strSql = "SELECT  @ourlegalnm  as [OurLegalNm],      @ouradd1 as [OurAdd1],@ouradd2 as [OurAdd2],@ourpincd   as [OurPinCd],@ourph as [OurPh],@ourgstno as [OurGStNo],'" & dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture) & "' as frmdt,'" & dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture) & "' as todt,  * from vw_saledatamast where salestatus is not null  and InvDt between @appdt1 and @appdt2 order by invidnew"
         Else
-            strSql = "SELECT  '" & dtp1.Value.ToString("dd/MMM/yy") & "' as frmdt,'" & dtp2.Value.ToString("dd/MMM/yy") & "' as todt,  * from vw_saledatamast where salestatus is null and  InvDt between @appdt1 and @appdt2 order by invidnew"
+            strSql = "SELECT  '" & dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture) & "' as frmdt,'" & dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture) & "' as todt,  * from vw_saledatamast where salestatus is null and  InvDt between @appdt1 and @appdt2 order by invidnew"
         End If
 
         Dim cmd As New SqlClient.SqlCommand(strSql, conn2)
 
         'Add parameters
-        cmd.Parameters.Add(New SqlClient.SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy")))
-        cmd.Parameters.Add(New SqlClient.SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy")))
+        cmd.Parameters.Add(New SqlClient.SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        cmd.Parameters.Add(New SqlClient.SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
         ' Concatenating with "" turns a Nothing setting into an empty string, so the parameter
         ' always has a value.
         cmd.Parameters.Add(New SqlClient.SqlParameter("@ourlegalnm", "" & OurLegalNmPr))
@@ -150,16 +151,16 @@ Public Class VwSalesCan
         Dim strSql As String
 
         If ComboBox1.SelectedIndex = 0 Then
-            strSql = "SELECT  '" & dtp1.Value.ToString("dd/MMM/yy") & "' as frmdt,'" & dtp2.Value.ToString("dd/MMM/yy") & "' as todt,  * from vw_saledatamast where salestatus is not null  and InvDt between @appdt1 and @appdt2 order by invidnew"
+            strSql = "SELECT  '" & dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture) & "' as frmdt,'" & dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture) & "' as todt,  * from vw_saledatamast where salestatus is not null  and InvDt between @appdt1 and @appdt2 order by invidnew"
         Else
-            strSql = "SELECT  '" & dtp1.Value.ToString("dd/MMM/yy") & "' as frmdt,'" & dtp2.Value.ToString("dd/MMM/yy") & "' as todt,  * from vw_saledatamast where salestatus is null and  InvDt between @appdt1 and @appdt2 order by invidnew"
+            strSql = "SELECT  '" & dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture) & "' as frmdt,'" & dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture) & "' as todt,  * from vw_saledatamast where salestatus is null and  InvDt between @appdt1 and @appdt2 order by invidnew"
         End If
 
         Dim cmd As New SqlClient.SqlCommand(strSql, conn2)
 
         'Add parameters
-        cmd.Parameters.Add(New SqlClient.SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy")))
-        cmd.Parameters.Add(New SqlClient.SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy")))
+        cmd.Parameters.Add(New SqlClient.SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        cmd.Parameters.Add(New SqlClient.SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
 
         'Create a DataAdapter to run the command and fill the dataset
         Dim da As New SqlClient.SqlDataAdapter(cmd)

@@ -5,6 +5,7 @@ Imports System.Drawing.Printing
 Imports System.Data
 Imports System.Data.SqlClient
 Imports EInvoicing.General
+Imports System.Globalization
 ''' <summary>
 ''' Shows a buyer's ledger statement or the all-accounts closing balance report for the dtp1 to dtp2
 ''' range, and can print the statement to the default printer.
@@ -107,10 +108,10 @@ Public Class VwStatmnt
                 " and InvDt between @appdt1 and @appdt2 order by invidnew"
         Dim cmd2 As SqlCommand = New SqlCommand(sqlCmd, conn2)
 
-        cmd2.Parameters.Add(New SqlParameter("@frmdt", dtp1.Value.ToString("dd/MMM/yy")))
-        cmd2.Parameters.Add(New SqlParameter("@todt", dtp2.Value.ToString("dd/MMM/yy")))
-        cmd2.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy")))
-        cmd2.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy")))
+        cmd2.Parameters.Add(New SqlParameter("@frmdt", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        cmd2.Parameters.Add(New SqlParameter("@todt", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        cmd2.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        cmd2.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
         Dim da As SqlDataAdapter = New SqlDataAdapter(cmd2)
         da.Fill(ds, "SalesData")
         da.Dispose()
@@ -272,8 +273,8 @@ Public Class VwStatmnt
 
             ' Dates go as text, e.g. 5 March 2024 becomes "05/Mar/24" under an English culture,
             ' since the month abbreviation follows the current culture.
-            Dim p1 As New SqlParameter("@date1", dtp1.Value.ToString("dd/MMM/yy"))
-            Dim p2 As New SqlParameter("@date2", dtp2.Value.ToString("dd/MMM/yy"))
+            Dim p1 As New SqlParameter("@date1", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture))
+            Dim p2 As New SqlParameter("@date2", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture))
             ' The buyer is matched by the trimmed combo text, not by the sno value, so typed text
             ' is sent as it stands.
             Dim p3 As New SqlParameter("@achead", Trim(cmbBuyer.Text))
@@ -307,11 +308,11 @@ Public Class VwStatmnt
                 " and InvDt between @appdt1 and @appdt2 order by invidnew"
         Dim cmd2 As SqlCommand = New SqlCommand(sqlCmd, conn2)
 
-        cmd2.Parameters.Add(New SqlParameter("@frmdt", dtp1.Value.ToString("dd/MMM/yy")))
-        cmd2.Parameters.Add(New SqlParameter("@todt", dtp2.Value.ToString("dd/MMM/yy")))
+        cmd2.Parameters.Add(New SqlParameter("@frmdt", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        cmd2.Parameters.Add(New SqlParameter("@todt", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
         cmd2.Parameters.Add(New SqlParameter("@buyno", If(cmbBuyer.SelectedValue, DBNull.Value)))
-        cmd2.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy")))
-        cmd2.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy")))
+        cmd2.Parameters.Add(New SqlParameter("@appdt1", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
+        cmd2.Parameters.Add(New SqlParameter("@appdt2", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))
         Dim da As SqlDataAdapter = New SqlDataAdapter(cmd2)
         da.Fill(ds, "SalesData")
         ' The name is stamped to the second, e.g. "05Mar24143015XML.xml", so two exports in the
@@ -403,8 +404,8 @@ Public Class VwStatmnt
             dataCmd.CommandType = CommandType.StoredProcedure
             da.SelectCommand = dataCmd
 
-            Dim p1 As New SqlParameter("@date1", dtp1.Value.ToString("dd/MMM/yy"))
-            Dim p2 As New SqlParameter("@date2", dtp2.Value.ToString("dd/MMM/yy"))
+            Dim p1 As New SqlParameter("@date1", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture))
+            Dim p2 As New SqlParameter("@date2", dtp2.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture))
             dataCmd.Parameters.Add(p1)
             dataCmd.Parameters.Add(p2)
 

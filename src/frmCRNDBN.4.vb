@@ -14,6 +14,7 @@ Imports OpenCvSharp
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 Imports System.Web.UI
+Imports System.Globalization
 Partial Public Class frmCRNDBN
     Inherits System.Windows.Forms.Form
 
@@ -139,7 +140,7 @@ Partial Public Class frmCRNDBN
                 cmd11.Parameters.AddWithValue("@destntn", Trim(cmbloctn.Text))
                 cmd11.Parameters.AddWithValue("@trdtid", trdtId)
                 ' The entry date is sent as text in dd/MMM/yy form, not as a date value.
-                cmd11.Parameters.AddWithValue("@ENTRYDt", dtp1.Value.ToString("dd/MMM/yy"))
+                cmd11.Parameters.AddWithValue("@ENTRYDt", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture))
                 cmd11.Parameters.AddWithValue("@deladd1", Trim(txtShipadd.Text))
                 cmd11.Parameters.AddWithValue("@deladd2", Trim(txtshipcity.Text))
                 cmd11.Parameters.AddWithValue("@sgstrt", Trim(lblsgst.Text))
