@@ -29,6 +29,7 @@ Public Class EInvScreenTests
         Sql("insert into tblTaxMast (TaxNm,TaxRt) values (@p0,5)", "GST " & u)
         Dim tax = Sql("select max(sno) from tblTaxMast")
         Sql("insert into tblmatloctn (locnnm,stateTyp) values (@p0,'Within')", "Site " & u)
+        Sql("insert into tblshipsupdet (BuyId,destntn,ShipPinCd) values (@p0,@p1,'247667')", buyer, "Site " & u)
         Dim boxes As List(Of String)
         Using f As New frmCRNDBN
             f.Show()
@@ -42,6 +43,25 @@ Public Class EInvScreenTests
         Dim sno = Sql("select max(SnoSale) from tbl_saleDataMast where BuyNo=@p0 and invtyp='CRN'", buyer)
         Assert.Equal(945D, CDec(Sql("select InvAmtaftroff from tbl_saleDataMast where SnoSale=@p0", sno)))
         Assert.Equal(64, CStr(Sql("select irnnostr from tbl_saleDataMast where SnoSale=@p0 and einvgen='yes' and acknostr is not null", sno)).Length)
+        ' The save replaces the buyer's ship-to row for the location; it does not lose it.
+        Assert.Equal(1, CInt(Sql("select count(*) from tblshipsupdet where BuyId=@p0 and destntn=@p1", buyer, "Site " & u)))
+    End Sub
+
+    <Fact>
+    Public Sub GstinLookUpsFillTheStateCodeAndTheShipToNames()
+        Sql("delete from tblgstDet where gstno in ('09AAGCS4567H1Z2','05AAACR5055K1Z7')")
+        Using f As New Form1
+            f.Show()
+            Type(f, "txtgstcd", "09AAGCS4567H1Z2")
+            Answer(Sub() Click(f, "Button9"))
+            Assert.Equal("09", f.Controls.Find("txtGstStCd", True)(0).Text)
+            Type(f, "txtshipgstcd", "05AAACR5055K1Z7")
+            Answer(Sub() Click(f, "Button11"))
+            Assert.Equal("ROORKEE BUILDERS PRIVATE LIMITED", f.Controls.Find("txtshiplegalnm", True)(0).Text)
+            Assert.Equal("ROORKEE BUILDERS", f.Controls.Find("txtshiptradenm", True)(0).Text)
+        End Using
+        ' Both look-ups keep what they found for the next time.
+        Assert.Equal(2, CInt(Sql("select count(*) from tblgstDet where gstno in ('09AAGCS4567H1Z2','05AAACR5055K1Z7')")))
     End Sub
 
     <Fact>
