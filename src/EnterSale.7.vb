@@ -49,6 +49,7 @@ Partial Public Class EnterSale
         Catch ex As Exception
             If conn2.State = ConnectionState.Open Then conn2.Close()
             cmbBuyer.SelectedIndex = -1
+            txtShipadd.Text = ""
             txtshipcity.Text = ""
             cmbMatrl.SelectedIndex = -1
             tbrt.Text = ""

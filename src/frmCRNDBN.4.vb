@@ -344,12 +344,10 @@ Partial Public Class frmCRNDBN
 
             Return invidnew
         Catch ex As Exception
+            ' A failed lookup is passed on to the caller, with the connection closed.
+            If conn2.State = ConnectionState.Open Then conn2.Close()
             Throw
         End Try
-
-        ' If the lookup throws, the error is passed on to the caller, so the function does not
-        ' return a value for a failed lookup.
-        If conn.State = ConnectionState.Open Then conn.Close()
     End Function
     Public Function generate_IRN_QR() As String
 
