@@ -291,7 +291,7 @@ Public Class BuyerMaster
 
         Catch ex As Exception
             ' Rollback undoes the insert, and the error text is shown as raised.
-            tran.Rollback()
+            If tran.Connection IsNot Nothing Then tran.Rollback()
             If conn.State = ConnectionState.Open Then conn.Close()
             MsgBox(ex.Message)
 
@@ -318,6 +318,8 @@ Public Class BuyerMaster
         txtShipadd.Text = ""
         txtshiplegalnm.Text = ""
         txtshipcity.Text = ""
+        txtshipadd2.Text = ""
+        cbshipstate.SelectedIndex = -1
         Try
             If DataGridView1.Rows.Count = 0 Then Exit Sub
         Catch ex As Exception
@@ -1220,7 +1222,7 @@ Public Class BuyerMaster
             MsgBox("Modified Successfully")
             bindgrid()
         Catch ex As Exception
-            tran.Rollback()
+            If tran.Connection IsNot Nothing Then tran.Rollback()
             If conn.State = ConnectionState.Open Then conn.Close()
             MsgBox(ex.Message)
 

@@ -341,7 +341,8 @@ Public Class CashRec
                 bindgridsales()
                 shobal()
             Catch ex As Exception
-                transaction.Rollback()
+                ' A committed transaction has no connection left and is not rolled back.
+                If transaction.Connection IsNot Nothing Then transaction.Rollback()
                 If conn.State = ConnectionState.Open Then
                     conn.Close()
                 End If
@@ -443,7 +444,8 @@ Public Class CashRec
                 bindgridsales()
                 shobal()
             Catch ex As Exception
-                transaction.Rollback()
+                ' A committed transaction has no connection left and is not rolled back.
+                If transaction.Connection IsNot Nothing Then transaction.Rollback()
                 If conn.State = ConnectionState.Open Then
                     conn.Close()
                 End If
@@ -569,7 +571,8 @@ Public Class CashRec
                 bindgridsales()
                 shobal()
             Catch ex As Exception
-                transaction.Rollback()
+                ' A committed transaction has no connection left and is not rolled back.
+                If transaction.Connection IsNot Nothing Then transaction.Rollback()
                 If conn.State = ConnectionState.Open Then
                     conn.Close()
                 End If

@@ -370,6 +370,9 @@ Partial Public Class EnterSale
                     tbTaxRt.Text = 0
                 End Try
             End If
+        Catch ex As SqlException
+            tbTaxRt.Text = 0
+            MsgBox(ex.Message)
         Catch ex As Exception
 
         End Try
@@ -551,8 +554,7 @@ Partial Public Class EnterSale
 
 
             ' Only closingbal, gststcd, gstcd, GSTStatus and crlt get defaults in SQL. The other
-            ' columns can come back as DBNull; the cast then throws inside its own Try, and the
-            ' General field keeps the value it had before.
+            ' columns can come back as DBNull, which the General fields take as an empty string.
             cmd2 = New SqlClient.SqlCommand("select round(isnull(closingbal,0),2) as ClosingBal,isnull(gststcd,'07') as gststcd,isnull(gstcd,'') as GStCd,isnull(GSTStatus,'Outer') as GSTStatus,isnull(crlt,0)CrLt ,PrNm,supfrm ,GSTCd ,mobno,emailoff ,AddLn1,AddLn2 ,city,bstate ,pincd  from tblsupdet2  where sno=@buyno and   username=@username", conn2)
 
             cmd2.Parameters.AddWithValue("@buyno", Trim(cmbBuyer.SelectedValue))
@@ -563,14 +565,14 @@ Partial Public Class EnterSale
             If dr.Read Then
 
                 Try
-                    General.pincd = dr("pincd")
+                    General.pincd = dr("pincd").ToString()
                 Catch ex As Exception
 
                 End Try
 
 
                 Try
-                    General.bstate = dr("bstate")
+                    General.bstate = dr("bstate").ToString()
                 Catch ex As Exception
 
                 End Try
@@ -578,53 +580,53 @@ Partial Public Class EnterSale
 
                 Try
 
-                    General.city = dr("city")
+                    General.city = dr("city").ToString()
                 Catch ex As Exception
 
                 End Try
 
 
                 Try
-                    General.AddLn2 = dr("AddLn2")
+                    General.AddLn2 = dr("AddLn2").ToString()
                 Catch ex As Exception
 
                 End Try
 
                 Try
 
-                    General.AddLn1 = dr("AddLn1")
+                    General.AddLn1 = dr("AddLn1").ToString()
                 Catch ex As Exception
 
                 End Try
 
                 Try
 
-                    General.emailoff = dr("emailoff")
+                    General.emailoff = dr("emailoff").ToString()
                 Catch ex As Exception
 
                 End Try
 
                 Try
-                    General.mobno = dr("mobno")
+                    General.mobno = dr("mobno").ToString()
                 Catch ex As Exception
 
                 End Try
 
                 Try
 
-                    General.GSTCd = dr("GSTCd")
+                    General.GSTCd = dr("GSTCd").ToString()
                 Catch ex As Exception
 
                 End Try
 
                 Try
-                    General.PrNm = dr("prnm")
+                    General.PrNm = dr("prnm").ToString()
                 Catch ex As Exception
 
                 End Try
 
                 Try
-                    General.supfrm = dr("supfrm")
+                    General.supfrm = dr("supfrm").ToString()
                 Catch ex As Exception
 
                 End Try
@@ -686,6 +688,8 @@ Partial Public Class EnterSale
 
             End If
 
+        Catch ex As SqlClient.SqlException
+            MsgBox(ex.Message)
         Catch ex As Exception
 
         End Try

@@ -24,9 +24,9 @@ Partial Public Class EnterSale
         conn2.Open()
         DataReader = cmdsql.ExecuteReader
         ' An aggregate without GROUP BY always returns one row, so Read succeeds even when this
-        ' buyer has no sales for the user.
+        ' buyer has no sales for the user; its NULL maximum then gives 0.
         If DataReader.Read Then
-            If DataReader.Item(0) > 0 Then
+            If Not IsDBNull(DataReader.Item(0)) AndAlso DataReader.Item(0) > 0 Then
                 invidnew = DataReader.Item(0)
             Else
                 invidnew = 0
@@ -76,7 +76,7 @@ Partial Public Class EnterSale
         DataReader = cmdsql.ExecuteReader
 
         If DataReader.Read Then
-            If DataReader.Item(0) > 0 Then
+            If Not IsDBNull(DataReader.Item(0)) AndAlso DataReader.Item(0) > 0 Then
                 invidnew = DataReader.Item(0)
                 General.invidsnosale = DataReader.Item(0)
             Else

@@ -377,6 +377,8 @@ Partial Public Class Form1
             Dim fromkey As Object = res.Substring(res.IndexOf(tosearch))
             Dim startpos As Integer = fromkey.IndexOf(tosearch)
             Dim endpos As Integer = fromkey.IndexOf(",")
+            ' The last key has no comma after it: its value runs to the end.
+            If endpos < 0 Then endpos = fromkey.Length
             ' fromkey starts at the key, so startpos is 0 and endpos is the first comma. For
             ' pncd":"123456","x" that is Substring(0, 14), giving pncd":"123456", which is then
             ' stripped to 123456.

@@ -85,8 +85,8 @@ Public Class FrmMaster
             cbirn.ValueMember = "snoinv"
             cbirn.Enabled = True
         Else
-            ' The old list is not cleared here, and Save to PDF still walks whatever items cbirn
-            ' holds.
+            ' The old list is cleared, so Save to PDF has no invoice of another party to walk.
+            cbirn.DataSource = Nothing
             cbirn.SelectedIndex = -1
             cbirn.Enabled = False
             Exit Sub

@@ -39,21 +39,42 @@ Public Module General
     End Sub
 
     ''' <summary>
-    ''' Checks the user name and password against tblusersac2. On a match sets username, userrole
-    ''' and isactiveuser and returns True; otherwise leaves them as they were.
+    ''' Checks the user name and password against tblusersac2: a changed password is stored as
+    ''' HashPassword gives it, an older row holds the password itself. On a match sets username,
+    ''' userrole and isactiveuser and returns True; otherwise leaves them as they were.
     ''' </summary>
     Public Function checklogin(uname As String, pwd As String) As Boolean
-        Using conn As New SqlConnection(connstr), cmd As New SqlCommand("select username,userrole,isactive from tblusersac2 where username=@username and pwd=@pwd", conn)
+        Using conn As New SqlConnection(connstr), cmd As New SqlCommand("select username,userrole,isactive,pwd from tblusersac2 where username=@username and (pwd=@pwd or pwd like 'pbkdf2$%')", conn)
             cmd.Parameters.AddWithValue("@username", uname)
             cmd.Parameters.AddWithValue("@pwd", pwd)
             conn.Open()
             Using dr = cmd.ExecuteReader()
                 If Not dr.Read() Then Return False
+                If dr("pwd").ToString().StartsWith("pbkdf2$") AndAlso dr("pwd").ToString() <> HashPassword(pwd, dr("pwd").ToString()) Then Return False
                 username = dr("username").ToString()
                 userrole = dr("userrole").ToString()
                 isactiveuser = dr("isactive").ToString()
                 Return True
             End Using
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Returns "pbkdf2$salt$key": PBKDF2 (HMAC-SHA1, 100000 rounds) of the password over a new
+    ''' random 12-byte salt, or over the salt of a stored value to check a password against it.
+    ''' The 48 characters fit tblusersac2.pwd.
+    ''' </summary>
+    Public Function HashPassword(pwd As String, Optional stored As String = Nothing) As String
+        Dim salt(11) As Byte
+        If stored Is Nothing Then
+            Using rng As New Security.Cryptography.RNGCryptoServiceProvider()
+                rng.GetBytes(salt)
+            End Using
+        Else
+            salt = Convert.FromBase64String(stored.Split("$"c)(1))
+        End If
+        Using kdf As New Security.Cryptography.Rfc2898DeriveBytes(pwd, salt, 100000)
+            Return "pbkdf2$" & Convert.ToBase64String(salt) & "$" & Convert.ToBase64String(kdf.GetBytes(18))
         End Using
     End Function
 

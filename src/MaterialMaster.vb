@@ -449,7 +449,7 @@ Public Class MaterialMaster
             bindgridLoctn()
 
         Catch ex As Exception
-            trn.Rollback()
+            If trn.Connection IsNot Nothing Then trn.Rollback()
             If conn.State = ConnectionState.Open Then
                 conn.Close()
             End If
@@ -504,7 +504,7 @@ Public Class MaterialMaster
             bindgridLoctn()
 
         Catch ex As Exception
-            trn.Rollback()
+            If trn.Connection IsNot Nothing Then trn.Rollback()
             If conn.State = ConnectionState.Open Then
                 conn.Close()
             End If

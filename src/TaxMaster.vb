@@ -114,7 +114,7 @@ Public Class TaxMaster
             ' Reloads so the new row appears, highest sno first.
             bindgrid()
         Catch ex As Exception
-            transaction.Rollback()
+            If transaction.Connection IsNot Nothing Then transaction.Rollback()
             If (conn.State = ConnectionState.Open) Then
                 conn.Close()
             End If
@@ -208,7 +208,7 @@ Public Class TaxMaster
             ' Reloads so the changed name and rate show in the grid.
             bindgrid()
         Catch ex As Exception
-            transaction.Rollback()
+            If transaction.Connection IsNot Nothing Then transaction.Rollback()
             If (conn.State = ConnectionState.Open) Then
                 conn.Close()
             End If

@@ -302,10 +302,9 @@ Public Class VwStatmnt
         Dim extension As String = Nothing
         Dim ds As New DataSet()
 
-        ' The query has no buyer condition, so the export holds every row in the date range for
-        ' all buyers.
+        ' The export holds the selected buyer's rows in the date range.
         Dim sqlCmd As String = "SELECT  @frmdt as frmdt, @todt as todt,  * from vw_saledatamastallTr where salestatus is null" +
-                " and InvDt between @appdt1 and @appdt2 order by invidnew"
+                " and buyno=@buyno and InvDt between @appdt1 and @appdt2 order by invidnew"
         Dim cmd2 As SqlCommand = New SqlCommand(sqlCmd, conn2)
 
         cmd2.Parameters.Add(New SqlParameter("@frmdt", dtp1.Value.ToString("dd/MMM/yy", CultureInfo.InvariantCulture)))

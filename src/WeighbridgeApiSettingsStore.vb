@@ -104,9 +104,8 @@ Public Module WeighbridgeApiSettingsStore
             EnsureTable(connection)
 
             ' The existence check and the UPDATE match on machine name and username, the same key
-            ' that LoadSettings reads. A new row takes the current machine name.
-            ' Because MachineName is the primary key, that INSERT fails if another user's row
-            ' already holds this machine name.
+            ' that LoadSettings reads and the table's primary key. A new row takes the current
+            ' machine name.
             Dim sql As String = "IF EXISTS (SELECT 1 FROM dbo.tbl_WeighbridgeApiSettings WHERE MachineName = @MachineName AND username=@Username) " &
                                 "BEGIN " &
                                 "UPDATE dbo.tbl_WeighbridgeApiSettings " &
@@ -197,7 +196,7 @@ Public Module WeighbridgeApiSettingsStore
                                        "ApiToken varchar(max) NULL, " &
                                        "CreatedOn datetime NOT NULL DEFAULT GETDATE(), " &
                                        "UpdatedOn datetime NOT NULL DEFAULT GETDATE(), " &
-                                       "CONSTRAINT PK_tbl_WeighbridgeApiSettings PRIMARY KEY (MachineName)" &
+                                       "CONSTRAINT PK_tbl_WeighbridgeApiSettings PRIMARY KEY (MachineName, Username)" &
                                        ") " &
                                        "END"
 
@@ -223,13 +222,13 @@ Public Module WeighbridgeApiSettingsStore
             command.ExecuteNonQuery()
         End Using
 
-        ' Keeps only the newest row per MachineName (latest UpdatedOn, then CreatedOn, then lowest
-        ' WBId). This runs before the unique index is created, because duplicate machine names
+        ' Keeps only the newest row per MachineName and Username (latest UpdatedOn, then CreatedOn,
+        ' then lowest WBId). This runs before the unique index is created, because duplicate keys
         ' would make that CREATE fail.
         Using command As New SqlCommand("IF OBJECT_ID('dbo.tbl_WeighbridgeApiSettings', 'U') IS NOT NULL " &
                                         "BEGIN " &
                                         ";WITH RankedSettings AS (" &
-                                        "SELECT MachineName, WBId, ROW_NUMBER() OVER (PARTITION BY MachineName ORDER BY UpdatedOn DESC, CreatedOn DESC, WBId) AS RowNumber " &
+                                        "SELECT MachineName, WBId, ROW_NUMBER() OVER (PARTITION BY MachineName, Username ORDER BY UpdatedOn DESC, CreatedOn DESC, WBId) AS RowNumber " &
                                         "FROM dbo.tbl_WeighbridgeApiSettings" &
                                         ") " &
                                         "DELETE FROM RankedSettings WHERE RowNumber > 1 " &
@@ -238,7 +237,7 @@ Public Module WeighbridgeApiSettingsStore
         End Using
 
         Using command As New SqlCommand("IF NOT EXISTS (SELECT 1 FROM sys.indexes WHERE name = 'UX_tbl_WeighbridgeApiSettings_MachineName' AND object_id = OBJECT_ID('dbo.tbl_WeighbridgeApiSettings')) " &
-                                        "CREATE UNIQUE INDEX UX_tbl_WeighbridgeApiSettings_MachineName ON dbo.tbl_WeighbridgeApiSettings (MachineName)", connection)
+                                        "CREATE UNIQUE INDEX UX_tbl_WeighbridgeApiSettings_MachineName ON dbo.tbl_WeighbridgeApiSettings (MachineName, Username)", connection)
             command.ExecuteNonQuery()
         End Using
     End Sub

@@ -41,8 +41,8 @@ Partial Public Class frmCRNDBN
     End Sub
     Public Sub taxrt()
         Try
-            ' If no tax row matches, tbTaxRt is left unchanged. It is set to 0 only when the read
-            ' itself fails.
+            ' If no tax row matches, tbTaxRt is left unchanged. It is set to 0 when the read or
+            ' the query fails.
             Dim cmd As New SqlCommand("select isnull(taxrt,0)as TaxRt from  tblTaxMast where [sno]=@sno")
             cmd.Connection = conn
             conn.Open()
@@ -56,6 +56,9 @@ Partial Public Class frmCRNDBN
                 End Try
             End If
 
+        Catch ex As SqlException
+            tbTaxRt.Text = 0
+            MsgBox(ex.Message)
         Catch ex As Exception
 
         End Try
@@ -221,60 +224,59 @@ Partial Public Class frmCRNDBN
             conn2.Open()
             dr = cmd2.ExecuteReader
             If dr.Read Then
-                ' Each column has its own Try because assigning a DBNull to a string throws. Only
-                ' that field is skipped, and its General value stays as it was for the previous
-                ' buyer.
+                ' Each column has its own Try. A NULL column becomes an empty string, so no
+                ' General value stays as it was for the previous buyer.
                 Try
-                    General.pincd = dr("pincd")
+                    General.pincd = dr("pincd").ToString()
                 Catch ex As Exception
 
                 End Try
                 Try
-                    General.bstate = dr("bstate")
+                    General.bstate = dr("bstate").ToString()
                 Catch ex As Exception
 
                 End Try
                 Try
-                    General.city = dr("city")
-                Catch ex As Exception
-
-                End Try
-
-                Try
-                    General.AddLn2 = dr("AddLn2")
-                Catch ex As Exception
-
-                End Try
-                Try
-                    General.AddLn1 = dr("AddLn1")
-                Catch ex As Exception
-
-                End Try
-                Try
-                    General.emailoff = dr("emailoff")
-                Catch ex As Exception
-
-                End Try
-                Try
-                    General.mobno = dr("mobno")
+                    General.city = dr("city").ToString()
                 Catch ex As Exception
 
                 End Try
 
                 Try
-                    ' "GSTCd" matches the raw column exactly, so a NULL code is skipped here.
+                    General.AddLn2 = dr("AddLn2").ToString()
+                Catch ex As Exception
+
+                End Try
+                Try
+                    General.AddLn1 = dr("AddLn1").ToString()
+                Catch ex As Exception
+
+                End Try
+                Try
+                    General.emailoff = dr("emailoff").ToString()
+                Catch ex As Exception
+
+                End Try
+                Try
+                    General.mobno = dr("mobno").ToString()
+                Catch ex As Exception
+
+                End Try
+
+                Try
+                    ' "GSTCd" matches the raw column exactly, so a NULL code gives "" here.
                     ' "gstcd" and "GSTCD" below resolve to the isnull column.
-                    General.GSTCd = dr("GSTCd")
+                    General.GSTCd = dr("GSTCd").ToString()
                 Catch ex As Exception
 
                 End Try
                 Try
-                    General.PrNm = dr("prnm")
+                    General.PrNm = dr("prnm").ToString()
                 Catch ex As Exception
 
                 End Try
                 Try
-                    General.supfrm = dr("supfrm")
+                    General.supfrm = dr("supfrm").ToString()
                 Catch ex As Exception
 
                 End Try
@@ -339,6 +341,8 @@ Partial Public Class frmCRNDBN
 
             End If
 
+        Catch ex As SqlException
+            MsgBox(ex.Message)
         Catch ex As Exception
 
         End Try

@@ -379,7 +379,9 @@ Partial Public Class frmCRNDBN
 
             If conn2.State = ConnectionState.Open Then conn2.Close()
         Catch ex As Exception
-
+            ' A failed lookup is passed on to the caller, with the connection closed.
+            If conn2.State = ConnectionState.Open Then conn2.Close()
+            Throw
         End Try
 
         If conn.State = ConnectionState.Open Then conn.Close()

@@ -178,7 +178,7 @@ Partial Public Class frmCRNDBN
         ' Both invoice and reprint ids are set to the newest sale of the selected buyer, which
         ' GetSalesData then reads through invidnew.
         If DataReader.Read Then
-            If DataReader.Item(0) > 0 Then
+            If Not IsDBNull(DataReader.Item(0)) AndAlso DataReader.Item(0) > 0 Then
                 General.invidnew = DataReader.Item(0)
                 General.invidsnosale = DataReader.Item(0)
             Else
@@ -440,7 +440,7 @@ FROM            tbl_saleDataMast LEFT OUTER JOIN
     End Function
 
     Private Sub DataGridView1_Click(sender As Object, e As EventArgs) Handles DataGridView1.Click
-        jaipapa()
+        ' A click on a cell's content already runs jaipapa through CellContentClick.
     End Sub
 
     Private Sub Panel1_Paint(sender As Object, e As PaintEventArgs) Handles Panel1.Paint

@@ -62,8 +62,8 @@ Partial Public Class frmCRNDBN
                 ' in this handler catches it.
                 Dim decodedSDATA As String = System.Text.Encoding.UTF8.GetString(System.Convert.FromBase64String(strData))
                 Dim decSData As Object = getPlainString(decodedSDATA)
-                txtshiplegalnm.Text = getResultStr(decSData, "tradeNam")
-                txtshiptradenm.Text = getResultStr(decSData, "lgnm")
+                txtshiplegalnm.Text = getResultStr(decSData, "lgnm")
+                txtshiptradenm.Text = getResultStr(decSData, "tradeNam")
                 txtShipadd.Text = getResultStr(decSData, "loc")
                 ' The street is read only from the text after "pradr", so an earlier "st" key is
                 ' skipped. If "pradr" is absent, IndexOf gives -1 and Substring throws.

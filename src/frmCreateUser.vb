@@ -196,7 +196,7 @@ Public Class frmCreateUser
 
                 Dim cmd As New SqlCommand(cmdstr, conn)
                 cmd.Parameters.AddWithValue("@username", username)
-                cmd.Parameters.AddWithValue("@pwd", Trim(txtpwd1.Text))
+                cmd.Parameters.AddWithValue("@pwd", HashPassword(Trim(txtpwd1.Text)))
 
                 cmd.Transaction = trans
                 cmd.ExecuteNonQuery()

@@ -302,6 +302,7 @@ Public Class invoice_api_test
             Next
         Catch ex As Exception
             MsgBox(ex.Message.ToString)
+            Return "%%%" + ex.Message
         End Try
         Dim postdata As String = New JavaScriptSerializer().Serialize(rootobject)
         Dim path As String = AppDomain.CurrentDomain.BaseDirectory & "//Resources//"
@@ -389,8 +390,8 @@ Public Class invoice_api_test
                                 cmdSql4.Transaction = transaction1
                                 cmdSql4.ExecuteNonQuery()
                                 ' The QR image and the sale record are written in two separate
-                                ' transactions, so either can be saved while the other fails. A
-                                ' failure of the second update is swallowed without a message.
+                                ' transactions, so either can be saved while the other fails. Each
+                                ' failure is shown.
                                 transaction1.Commit()
                                 If conn2.State = ConnectionState.Open Then
                                     conn2.Close()
@@ -430,15 +431,16 @@ Public Class invoice_api_test
                                 If conn2.State = ConnectionState.Open Then
                                     conn2.Close()
                                 End If
+                                MsgBox(ex3.Message)
                             End Try
                         Catch ex4 As Exception
+                            MsgBox(ex4.Message)
                         End Try
                         Dim status As String = generate_einv_root.Status
                         Dim SignedQRCode As Object
                         ' Decoding is tried with padding first and without it as fallback;
                         ' get_Invoice_by_irn tries them in the opposite order. If both throw, the
-                        ' outer handler swallows the exception and invoice_end keeps its earlier
-                        ' value.
+                        ' outer handler returns "%%%" with the error text.
                         Try
                             SignedQRCode = Decode2(unsigend_Invoice)
                         Catch ex As Exception
@@ -466,6 +468,7 @@ Public Class invoice_api_test
                         End If
                     End If
                 Catch ex As Exception
+                    invoice_end = "%%%" + error_details + ex.Message
                 End Try
             Else
                 Try

@@ -144,6 +144,11 @@ Public Class CashReportTests
             Click(f, "cmdCloBal")
             Dim mine = Shown(f).Single(Function(r) r(0) = "Stmt A " & u)
             Assert.StartsWith("650", mine(4))
+            ' The XML export holds the selected buyer's sales alone.
+            AddSale(NewBuyer("Stmt B"), "")
+            Dim xml = WrittenFile(Answer(Sub() f.exporttoxml()).Last())
+            Dim ds As New DataSet : ds.ReadXml(xml) : File.Delete(xml)
+            Assert.Equal({CStr(a)}, ds.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("BuyNo"))).ToArray())
         End Using
     End Sub
 
@@ -212,6 +217,10 @@ Public Class CashReportTests
             C(Of ComboBox)(f, "cbparty").SelectedValue = a
             Click(f, "Button1")
             Assert.Equal({"Done"}, Answer(Sub() Click(f, "Button8"), Function(t) DialogResult.OK, folder))
+            ' Days without the party's e-invoices clear the list, so Save to PDF has nothing to save.
+            C(Of DateTimePicker)(f, "dtp1").Value = New Date(1980, 1, 1) : C(Of DateTimePicker)(f, "dtp2").Value = New Date(1980, 1, 1)
+            Click(f, "Button1")
+            Assert.Equal(0, C(Of ComboBox)(f, "cbirn").Items.Count)
         End Using
         Dim pdfs = Directory.GetFiles(folder, "EINV_*.pdf", SearchOption.AllDirectories)
         Assert.Equal(2, pdfs.Length)

@@ -30,9 +30,19 @@ Public Class EInvScreenTests
         Dim tax = Sql("select max(sno) from tblTaxMast")
         Sql("insert into tblmatloctn (locnnm,stateTyp) values (@p0,'Within')", "Site " & u)
         Sql("insert into tblshipsupdet (BuyId,destntn,ShipPinCd) values (@p0,@p1,'247667')", buyer, "Site " & u)
+        Sql("insert into tblsupdet2 (Username,supfrm,opbal,closingbal) values ('admin',@p0,0,0)", "Bare buyer " & u)
+        Dim bare = Sql("select max(sno) from tblsupdet2")
         Dim boxes As List(Of String)
         Using f As New frmCRNDBN
             f.Show()
+            ' A buyer without address or sales after one with them: nothing of the first is kept,
+            ' and Print prints empty papers.
+            Pick(f, "cmbBuyer", buyer) : Pick(f, "cmbBuyer", bare)
+            Assert.Equal("", General.pincd)
+            Assert.Equal(2, Answer(Sub() Click(f, "Button1")).Count)
+            ' A plain click on the grid, beside the click on a cell's content, asks nothing.
+            Dim grid = f.Controls.Find("DataGridView1", True)(0)
+            Assert.Empty(Answer(Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {EventArgs.Empty})))
             Pick(f, "cmbBuyer", buyer) : Pick(f, "cmbMatrl", mat) : Pick(f, "cmbTax", tax) : Pick(f, "cmbloctn", "Site " & u)
             CType(f.Controls.Find("rbcrn", True)(0), RadioButton).Checked = True
             Type(f, "txtwt", "2") : Type(f, "txtemptwt", "12.5") : Type(f, "txtvehno", "UK07CA1234") : Type(f, "txtcrdrrem", "Rate difference")
@@ -59,9 +69,17 @@ Public Class EInvScreenTests
             Answer(Sub() Click(f, "Button11"))
             Assert.Equal("ROORKEE BUILDERS PRIVATE LIMITED", f.Controls.Find("txtshiplegalnm", True)(0).Text)
             Assert.Equal("ROORKEE BUILDERS", f.Controls.Find("txtshiptradenm", True)(0).Text)
+            ' The last key of a reply has no comma after it.
+            Assert.Equal("Range-II", f.getResultStr("sts:Active,ctj:Range-II", "ctj"))
         End Using
         ' Both look-ups keep what they found for the next time.
         Assert.Equal(2, CInt(Sql("select count(*) from tblgstDet where gstno in ('09AAGCS4567H1Z2','05AAACR5055K1Z7')")))
+        Using f As New frmCRNDBN
+            f.Show()
+            Type(f, "txtshipgstcd", "05AAACR5055K1Z7")
+            Answer(Sub() Click(f, "Button4"))
+            Assert.Equal("ROORKEE BUILDERS PRIVATE LIMITED", f.Controls.Find("txtshiplegalnm", True)(0).Text)
+        End Using
     End Sub
 
     <Fact>

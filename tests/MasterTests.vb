@@ -51,12 +51,14 @@ Public Class MasterTests
     Public Sub ShipToIsAddedThenModifiedWithPinAndStateCode()
         Dim name = NewBuyer()
         Sql("insert into tblmatloctn (locnnm,stateTyp) values (@p0,'Outer')", "Site " & u)
+        Sql("insert into tblmatloctn (locnnm,stateTyp) values (@p0,'Outer')", "Bare " & u)
         Using f As New BuyerMaster
             f.Show()
             SelectRow(f.DataGridView1, 1, name)
             f.shodet()
             f.cmbloctn.SelectedIndex = f.cmbloctn.FindStringExact("Site " & u)
             f.txtshipgstcd.Text = "09AAGCS4567H1Z2"
+            f.txtshipadd2.Text = "Block B"
             Assert.Equal({"Select SHip State"}, Answer(Sub() f.Button1.PerformClick()))
             f.cbshipstate.SelectedIndex = f.cbshipstate.FindStringExact("Uttarakhand")
             f.txtshippincd.Text = "248001"
@@ -64,6 +66,10 @@ Public Class MasterTests
             f.cbshipstate.SelectedIndex = f.cbshipstate.FindStringExact("Uttar Pradesh")
             f.txtshippincd.Text = "247001"
             Assert.Equal({"Shipping Details Modified Successfully"}, Answer(Sub() f.Button2.PerformClick()))
+            ' A location without a ship-to row keeps nothing of the one shown before.
+            f.cmbloctn.SelectedIndex = f.cmbloctn.FindStringExact("Bare " & u)
+            Assert.Equal("", f.txtshipadd2.Text)
+            Assert.NotEqual("Uttar Pradesh", f.cbshipstate.Text)
         End Using
         Assert.Equal("247001", Sql("select ShipPinCd from tblshipsupdet where destntn=@p0", "Site " & u))
         Assert.Equal(9, CInt(Sql("select ShipStCd from tblshipsupdet where destntn=@p0", "Site " & u)))
@@ -157,6 +163,10 @@ Public Class MasterTests
         End Using
         Assert.False(General.checklogin("pw" & u, "old1"))
         Assert.True(General.checklogin("pw" & u, "new1"))
+        ' The new password is stored hashed, and the stored text itself does not log in.
+        Dim stored = CStr(Sql("select pwd from tblusersac2 where username=@p0", "pw" & u))
+        Assert.StartsWith("pbkdf2$", stored)
+        Assert.False(General.checklogin("pw" & u, stored))
     End Sub
 
     <Fact>

@@ -143,8 +143,13 @@ Public Class SaleTests
         ' A sale of another user first, so that sale numbers and invoice numbers differ.
         Sql("insert into tbl_saleDataMast (Username,invtyp,BuyNo) values ('other','INV',0)")
         Dim sale = NewSale(NewToken("RP" & u), "RP" & u)
+        Sql("insert into tblsupdet2 (Username,supfrm,crlt,bstate,GSTStCd,opbal,closingbal) values ('admin',@p0,0,'Uttarakhand',5,0,0)", "No sale " & u)
         Using f As New EnterSale
             f.Show()
+            ' A buyer without sales prints empty papers.
+            Pick(f.cmbBuyer, "No sale " & u)
+            Assert.Equal(2, Answer(Sub() f.Button1.PerformClick()).Count)
+            Assert.Equal(0, CInt(General.invidnew))
             Pick(f.cmbBuyer, buyer)
             Dim boxes = Answer(Sub() f.Button1.PerformClick(), Function(t) If(t.Contains("Invoice"), DialogResult.No, DialogResult.Yes))
             Assert.Equal({"Do you want to Print Invoice?", "Do you want to Print Wt Slip?"}, boxes)

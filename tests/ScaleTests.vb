@@ -38,5 +38,14 @@ Public Class ScaleTests
         End Using
         Assert.Equal("LESSEE-9", Sql("select LesseeId from tbl_WeighbridgeApiSettings where Username='admin'"))
         Assert.StartsWith("AT-", CStr(Sql("select ApiToken from tbl_WeighbridgeApiSettings where Username='admin'")))
+        ' A second user of this machine saves settings of his own.
+        General.username = "wbuser2"
+        Using f As New WeighbridgeApiSettingsForm
+            f.Show()
+            f.txtWBId.Text = "WB001" : f.txtLesseeId.Text = "LESSEE-2" : f.txtRefreshToken.Text = "RT-WB001-TEST" : f.txtApiToken.Text = ""
+            Assert.Equal({"Weighbridge API settings saved."}, Answer(Sub() f.btnSaveApi.PerformClick()))
+        End Using
+        General.username = "admin"
+        Assert.Equal("LESSEE-2", Sql("select LesseeId from tbl_WeighbridgeApiSettings where Username='wbuser2'"))
     End Sub
 End Class
