@@ -50,7 +50,8 @@ Public Module General
             conn.Open()
             Using dr = cmd.ExecuteReader()
                 If Not dr.Read() Then Return False
-                If dr("pwd").ToString().StartsWith("pbkdf2$") AndAlso dr("pwd").ToString() <> HashPassword(pwd, dr("pwd").ToString()) Then Return False
+                Dim stored = dr("pwd").ToString()
+                If stored.StartsWith("pbkdf2$") AndAlso stored <> HashPassword(pwd, stored) Then Return False
                 username = dr("username").ToString()
                 userrole = dr("userrole").ToString()
                 isactiveuser = dr("isactive").ToString()
